@@ -1,0 +1,73 @@
+Imports System
+Imports System.ComponentModel
+
+''' <summary>
+''' Choice list for a string property shown in a property grid. The type is not exposed to COM.
+''' </summary>
+<System.Runtime.InteropServices.ComVisibleAttribute(False)> _
+Public Class SolutionTypeConverter
+    Inherits StringConverter
+
+    ' Summary:
+    '     Overloaded. Returns whether this object supports a standard set of values that
+    '     can be picked from a list.
+    '
+    ' Parameters:
+    '   context:
+    '     An System.ComponentModel.ITypeDescriptorContext that provides a format context.
+    '
+    ' Returns:
+    '     true if System.ComponentModel.BaseNumberConverter.GetStandardValues(System.ComponentModel.ITypeDescriptorContext)
+    '     should be called to find a common set of values the object supports; otherwise,
+    '     false.
+    Public Overrides Function GetStandardValuesSupported(ByVal context As System.ComponentModel.ITypeDescriptorContext) As Boolean
+        ' Returning True makes the grid offer the list as a drop-down.
+        Return True
+    End Function
+    ' Summary:
+    '     Overloaded. Returns a collection of standard values valid for the given context.
+    '
+    ' Parameters:
+    '   context:
+    '     An System.ComponentModel.ITypeDescriptorContext that provides a format context
+    '     that can be used to extract additional information about the environment
+    '     from which this converter is invoked. This parameter or properties of this
+    '     parameter can be null.
+    '
+    ' Returns:
+    '     A System.ComponentModel.TypeConverter.StandardValuesCollection that holds
+    '     a standard set of valid values, or null if the data type does not support
+    '     a standard set of values.
+    Public Overrides Function GetStandardValues(ByVal context As System.ComponentModel.ITypeDescriptorContext) As System.ComponentModel.TypeConverter.StandardValuesCollection
+        ' Five entries that mix words ("All", "None") with numbers held as text ("1", "5", "10").
+        ' Code reading the property must handle the word forms before any numeric conversion.
+        Dim values(4) As String
+        values(0) = "All"
+        values(1) = "None"
+        values(2) = "1"
+        values(3) = "5"
+        values(4) = "10"
+        Return New StandardValuesCollection(values)
+    End Function
+    ' Summary:
+    '     Overloaded. Returns whether the collection of standard values returned from
+    '     System.ComponentModel.BaseNumberConverter.GetStandardValues(System.ComponentModel.ITypeDescriptorContext)
+    '     is an exclusive list.
+    '
+    ' Parameters:
+    '   context:
+    '     An System.ComponentModel.ITypeDescriptorContext that provides a format context
+    '     that can be used to extract additional information about the environment
+    '     from which this converter is invoked. This parameter or properties of this
+    '     parameter can be null.
+    '
+    ' Returns:
+    '     true if the System.ComponentModel.TypeConverter.StandardValuesCollection
+    '     returned from GetStandardValues(ITypeDescriptorContext context) is an
+    '     exclusive list of possible values, where the user cannot add additional
+    '     values, otherwise false.
+    Public Overrides Function GetStandardValuesExclusive(ByVal context As System.ComponentModel.ITypeDescriptorContext) As Boolean
+        ' Exclusive: the grid refuses values outside these five, so no other number can be typed.
+        Return True
+    End Function
+End Class
