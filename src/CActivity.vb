@@ -4,6 +4,687 @@ Imports System.Drawing
 Imports System.Drawing.Printing
 Imports Xceed.Grid
 
+''' <summary>
+''' Base of every worksheet activity: identity, pages and their headers and footers, zoom,
+''' document (paper) settings, and the overridable steps FWorkspace calls. Subclasses build and
+''' draw the content of the pages.
+''' SaveSpecificProperties writes every public property through reflection, so none of these may
+''' be Nothing or indexed; Browsable(False) keeps them out of the property grid.
+''' </summary>
+Public Class CActivity
+
+#Region "Member Variables"
+
+    Private m_strModuleName As String = "CActivity"
+    Private _intIndex As Integer = 0
+    Private _strKey As String = String.Empty
+    Private _strActivityName As String = String.Empty
+    Private _strActivityTitle As String = String.Empty
+    Private _strActivityType As String = String.Empty
+    Private _strActivityFilePath As String = String.Empty
+    Private _blnActivityIsDirty As Boolean = False
+    Private _blnLoadingProperties As Boolean = False
+    Private _sngZoom As Single = 0.5
+    Private _intCurrentPage As Integer = 0
+    Private _objPages As New CPageCollection
+    Private _objDocumentProperties As New CDocumentProperties
+    Private _objHeaders As New CHeaders
+    Private _objFooters As New CFooters
+    Private _objPageGraphics As Graphics
+    Private _intPrintPage As Integer = 0
+
+#End Region
+
+#Region "Properties"
+
+    <System.ComponentModel.Browsable(False)> Public Property Index() As Integer
+        Get
+            Return _intIndex
+        End Get
+        Set(ByVal Value As Integer)
+            _intIndex = Value
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' The key in the workspace's activity collection, which is the ActivityTitle and the tab's
+    ''' Title.
+    ''' </summary>
+    <System.ComponentModel.Browsable(False)> Public Property Key() As String
+        Get
+            Return _strKey
+        End Get
+        Set(ByVal Value As String)
+            _strKey = Value
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' The kind of activity, "Word Search": written to files as Activity and names the defaults
+    ''' file.
+    ''' </summary>
+    <System.ComponentModel.Browsable(False)> Public Property ActivityName() As String
+        Get
+            Return _strActivityName
+        End Get
+        Set(ByVal Value As String)
+            _strActivityName = Value
+        End Set
+    End Property
+
+    <System.ComponentModel.Browsable(False)> Public Property ActivityTitle() As String
+        Get
+            Return _strActivityTitle
+        End Get
+        Set(ByVal Value As String)
+            _strActivityTitle = Value
+        End Set
+    End Property
+
+    <System.ComponentModel.Browsable(False)> Public Property ActivityType() As String
+        Get
+            Return _strActivityType
+        End Get
+        Set(ByVal Value As String)
+            _strActivityType = Value
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' Empty until the activity is saved to or opened from a file.
+    ''' </summary>
+    <System.ComponentModel.Browsable(False)> Public Property ActivityFilePath() As String
+        Get
+            Return _strActivityFilePath
+        End Get
+        Set(ByVal Value As String)
+            _strActivityFilePath = Value
+        End Set
+    End Property
+
+    <System.ComponentModel.Browsable(False)> Public Property ActivityIsDirty() As Boolean
+        Get
+            Return _blnActivityIsDirty
+        End Get
+        Set(ByVal Value As Boolean)
+            _blnActivityIsDirty = Value
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' While True the DocumentGenerate, DocumentRefresh and CheckBadWords handlers do nothing, so
+    ''' settings can be loaded or laid out without rebuilding the worksheet each time.
+    ''' </summary>
+    <System.ComponentModel.Browsable(False)> Public Property LoadingProperties() As Boolean
+        Get
+            Return _blnLoadingProperties
+        End Get
+        Set(ByVal Value As Boolean)
+            _blnLoadingProperties = Value
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' Preview scale; 1 draws a page at 100 pixels per inch.
+    ''' </summary>
+    <System.ComponentModel.Browsable(False)> Public Property Zoom() As Single
+        Get
+            Return _sngZoom
+        End Get
+        Set(ByVal Value As Single)
+            _sngZoom = Value
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' The page shown, 0-based.
+    ''' </summary>
+    <System.ComponentModel.Browsable(False)> Public Property CurrentPage() As Integer
+        Get
+            Return _intCurrentPage
+        End Get
+        Set(ByVal Value As Integer)
+            _intCurrentPage = Value
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' The pages of the worksheet; an index is a page number.
+    ''' </summary>
+    <System.ComponentModel.Browsable(False)> Public ReadOnly Property Pages() As CPageCollection
+        Get
+            Return _objPages
+        End Get
+    End Property
+
+    <System.ComponentModel.Browsable(False)> Public ReadOnly Property DocumentProperties() As CDocumentProperties
+        Get
+            Return _objDocumentProperties
+        End Get
+    End Property
+
+    <PropGridX.DisplayName("Header"), PropGridX.PropertyOrder(7)> _
+    Public ReadOnly Property Headers() As CHeaders
+        Get
+            Return _objHeaders
+        End Get
+    End Property
+
+    <PropGridX.DisplayName("Footer"), PropGridX.PropertyOrder(8)> _
+    Public ReadOnly Property Footers() As CFooters
+        Get
+            Return _objFooters
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' The preview bitmap's Graphics, kept by DrawPage for ReDrawPage.
+    ''' </summary>
+    Protected Property PageGraphics() As Graphics
+        Get
+            Return _objPageGraphics
+        End Get
+        Set(ByVal Value As Graphics)
+            _objPageGraphics = Value
+        End Set
+    End Property
+
+#End Region
+
+#Region "Initialization"
+
+    ''' <summary>
+    ''' A change to a header or footer setting lays the pages out again.
+    ''' </summary>
+    Public Sub New()
+        Try
+            AddHandler Headers.FirstPageHeader.DocumentRefresh, AddressOf DocumentRefresh
+            AddHandler Headers.SubPageHeader.DocumentRefresh, AddressOf DocumentRefresh
+            AddHandler Footers.FirstPageFooter.DocumentRefresh, AddressOf DocumentRefresh
+            AddHandler Footers.SubPageFooter.DocumentRefresh, AddressOf DocumentRefresh
+        Catch ex As Exception
+            MExceptionHandler.HandleException(m_strModuleName, ex)
+        End Try
+    End Sub
+
+    Public Overridable Sub Initiate()
+    End Sub
+
+    Public Overridable Sub Initiate(ByVal strFilePath As String)
+    End Sub
+
+    Public Overridable Sub InitiateFromWizard(ByVal struct As MyStructures.WizardOptions)
+    End Sub
+
+    Public Overridable Sub SelectDataFile(ByVal name As String)
+    End Sub
+
+#End Region
+
+#Region "Generation and Drawing"
+
+    Public Overridable Sub GenerateNew()
+    End Sub
+
+    Public Overridable Sub GenerateFromFile()
+    End Sub
+
+    Public Overridable Sub Generate()
+    End Sub
+
+    Public Overridable Sub Refresh()
+    End Sub
+
+    Public Overridable Sub BadWordCheck()
+    End Sub
+
+    Public Overridable Sub Draw(ByVal intPageNumber As Integer, ByVal objGraphics As Graphics, ByVal intLeftOffSet As Integer, ByVal intTopOffSet As Integer, ByVal sngZoom As Single, ByVal objStringFormat As StringFormat)
+    End Sub
+
+    Public Overridable Sub DrawPage()
+    End Sub
+
+    Public Overridable Sub ReDrawPage()
+    End Sub
+
+    Public Overridable Function GetDisplay() As System.Windows.Forms.UserControl
+        Return Nothing
+    End Function
+
+    Public Overridable Function GetPropertyGrid() As System.Windows.Forms.PropertyGrid
+        Return Nothing
+    End Function
+
+    Public Overridable Sub RefreshPropertyGrid()
+    End Sub
+
+    Public Overridable Sub RefreshDataFiles()
+    End Sub
+
+    ''' <summary>
+    ''' Keeps the grid in the order the activity's converter gives (PropertyOrder).
+    ''' </summary>
+    Public Sub PropertyGridLayout(ByVal objPropertyGrid As System.Windows.Forms.PropertyGrid)
+        Try
+            objPropertyGrid.PropertySort = System.Windows.Forms.PropertySort.NoSort
+            objPropertyGrid.Refresh()
+        Catch ex As Exception
+            MExceptionHandler.HandleException(m_strModuleName, ex)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Adds a page inside the margins with its header (first-page settings on page 0, later-page
+    ''' settings after) and footer, and returns its work area: the page width, from 10 under the
+    ''' header to 10 above the footer. The header writes back into its settings (the auto date), so
+    ''' LoadingProperties is held meanwhile to keep that from laying the pages out again.
+    ''' </summary>
+    Public Function AddNewPage() As CTable
+        Dim objPage As CPage
+        Dim blnLoading As Boolean = LoadingProperties
+        Try
+            objPage = New CPage(Pages.Count)
+            With DocumentProperties
+                objPage.Left = .MarginsLeft
+                objPage.Top = .MarginsTop
+                objPage.Width = .BoundsWidth - .MarginsLeft - .MarginsRight
+                objPage.Height = .BoundsHeight - .MarginsTop - .MarginsBottom
+            End With
+
+            LoadingProperties = True
+            If Pages.Count = 0 Then
+                objPage.Header.UpdatePrimary(objPage.Left, objPage.Top, objPage.Width, Headers.FirstPageHeader)
+                objPage.Footer.Update(objPage.Left, objPage.Top + objPage.Height, objPage.Width, Footers.FirstPageFooter)
+            Else
+                objPage.Header.UpdateAdditional(objPage.Left, objPage.Top, objPage.Width, Headers.SubPageHeader)
+                objPage.Footer.Update(objPage.Left, objPage.Top + objPage.Height, objPage.Width, Footers.SubPageFooter)
+            End If
+
+            objPage.WorkArea.Left = objPage.Left
+            objPage.WorkArea.Width = objPage.Width
+            objPage.WorkArea.Top = objPage.Header.Top + objPage.Header.Height + 10
+            objPage.WorkArea.Height = objPage.Footer.Top - 10 - objPage.WorkArea.Top
+
+            Pages.Add(objPage)
+            Return objPage.WorkArea
+        Catch ex As Exception
+            MExceptionHandler.HandleException(m_strModuleName, ex)
+        Finally
+            LoadingProperties = blnLoading
+        End Try
+    End Function
+
+    ''' <summary>
+    ''' Starts the pages again from one empty first page; the layout adds the pages it needs.
+    ''' </summary>
+    Public Sub SetupDocument()
+        Try
+            Pages.Clear()
+            AddNewPage()
+        Catch ex As Exception
+            MExceptionHandler.HandleException(m_strModuleName, ex)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Draws one page: white paper first when blnClear is set (the preview bitmap is reused, so
+    ''' answers switched off disappear), then header, footer and the activity's content.
+    ''' </summary>
+    Public Sub PageDraw(ByVal objPage As CPage, ByVal objGraphics As Graphics, ByVal intLeftOffSet As Integer, ByVal intTopOffSet As Integer, ByVal sngZoom As Single, ByVal blnClear As Boolean)
+        Dim objStringFormat As StringFormat
+        Try
+            objGraphics.SmoothingMode = Drawing2D.SmoothingMode.AntiAlias
+            If blnClear Then
+                objGraphics.FillRectangle(Brushes.White, -intLeftOffSet, -intTopOffSet, DocumentProperties.BoundsWidth * sngZoom, DocumentProperties.BoundsHeight * sngZoom)
+            End If
+            objStringFormat = New StringFormat
+            objPage.Header.Draw(objGraphics, intLeftOffSet, intTopOffSet, sngZoom, objStringFormat)
+            objPage.Footer.Draw(objGraphics, intLeftOffSet, intTopOffSet, sngZoom, objStringFormat)
+            Draw(objPage.PageNumber, objGraphics, intLeftOffSet, intTopOffSet, sngZoom, objStringFormat)
+        Catch ex As Exception
+            MExceptionHandler.HandleException(m_strModuleName, ex)
+        End Try
+    End Sub
+
+#End Region
+
+#Region "Property Events"
+
+    ''' <summary>
+    ''' The property handlers are quiet while settings load and before the first page exists (the
+    ''' activity is not yet the workspace's active one then).
+    ''' </summary>
+    Public Sub DocumentGenerate(ByVal sender As Object, ByVal e As DocumentGenerateEventArgs)
+        If LoadingProperties Or Pages.Count = 0 Then Exit Sub
+        Generate()
+    End Sub
+
+    Public Sub DocumentRefresh(ByVal sender As Object, ByVal e As DocumentRefreshEventArgs)
+        If LoadingProperties Or Pages.Count = 0 Then Exit Sub
+        Refresh()
+    End Sub
+
+    Public Sub CheckBadWords(ByVal sender As Object, ByVal e As CheckBadWordsEventArgs)
+        If LoadingProperties Or Pages.Count = 0 Then Exit Sub
+        BadWordCheck()
+    End Sub
+
+#End Region
+
+#Region "Files and Printing"
+
+    Public Overridable Sub SaveSpecificProperties(ByVal objXMLTextWriter As System.Xml.XmlTextWriter, ByVal blnSaveSettingsOnly As Boolean)
+    End Sub
+
+    ''' <summary>
+    ''' Writes the worksheet, or with blnSaveSettingsOnly only its settings, as UTF-16 XML: a root in
+    ''' the namespace every reader searches (its children inherit it), ApplicationInfo, the common
+    ''' settings that LoadCommonActivitySettings reads back, then the activity's own part. Returns
+    ''' False when the file cannot be written, the disk-full error that SaveSpecificProperties
+    ''' passes up included.
+    ''' </summary>
+    Public Function SaveDataToXML(ByVal strFilePath As String, ByVal blnSaveSettingsOnly As Boolean) As Boolean
+        Dim objXMLTextWriter As System.Xml.XmlTextWriter = Nothing
+        Try
+            objXMLTextWriter = New System.Xml.XmlTextWriter(strFilePath, System.Text.Encoding.Unicode)
+            objXMLTextWriter.Formatting = System.Xml.Formatting.Indented
+            objXMLTextWriter.Indentation = 4
+            objXMLTextWriter.WriteStartDocument()
+            objXMLTextWriter.WriteStartElement("Worksheet", "Schoolhouse Technologies")
+
+            objXMLTextWriter.WriteStartElement("ApplicationInfo")
+            objXMLTextWriter.WriteElementString("Application", MStart.Workspace.ApplicationName)
+            objXMLTextWriter.WriteElementString("Version", Reflection.Assembly.GetExecutingAssembly.GetName.Version.ToString)
+            objXMLTextWriter.WriteElementString("Activity", ActivityName)
+            objXMLTextWriter.WriteEndElement()
+
+            ' Paper and margins, headers and footers: one Property element each, in the shape of
+            ' MUtilities.SaveProperties.
+            objXMLTextWriter.WriteStartElement("CommonSettings")
+            SaveCommonProperties(objXMLTextWriter, "DocumentProperties", DocumentProperties)
+            SaveCommonProperties(objXMLTextWriter, "FirstPageHeader", Headers.FirstPageHeader)
+            SaveCommonProperties(objXMLTextWriter, "SubPageHeader", Headers.SubPageHeader)
+            SaveCommonProperties(objXMLTextWriter, "FirstPageFooter", Footers.FirstPageFooter)
+            SaveCommonProperties(objXMLTextWriter, "SubPageFooter", Footers.SubPageFooter)
+            objXMLTextWriter.WriteEndElement()
+
+            SaveSpecificProperties(objXMLTextWriter, blnSaveSettingsOnly)
+
+            objXMLTextWriter.WriteEndElement()
+            objXMLTextWriter.WriteEndDocument()
+            Return True
+        Catch ex As Exception
+            MExceptionHandler.HandleException(m_strModuleName, ex)
+            Return False
+        Finally
+            If Not objXMLTextWriter Is Nothing Then objXMLTextWriter.Close()
+        End Try
+    End Function
+
+    Private Sub SaveCommonProperties(ByVal objXMLTextWriter As System.Xml.XmlTextWriter, ByVal strName As String, ByVal objProperties As Object)
+        objXMLTextWriter.WriteStartElement("Property")
+        objXMLTextWriter.WriteElementString("Name", strName)
+        objXMLTextWriter.WriteElementString("Type", objProperties.GetType.Name)
+        MUtilities.SaveProperties(objXMLTextWriter, objProperties)
+        objXMLTextWriter.WriteEndElement()
+    End Sub
+
+    ''' <summary>
+    ''' Keeps this worksheet's settings as the defaults of the next new one, unless a reset in
+    ''' Preferences blocks that until the program restarts.
+    ''' </summary>
+    Public Sub SaveActivitySettings()
+        Try
+            If [Global].BlockWorksheetSettingsSave Then Exit Sub
+            SaveDataToXML(MUtilities.ApplicationDataFolder & "\" & ActivityName.ToLower & ".xml", True)
+        Catch ex As Exception
+            MExceptionHandler.HandleException(m_strModuleName, ex)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Reads back the common settings SaveDataToXML writes. A missing or unreadable file or section
+    ''' leaves the current settings; a stored value a property rejects is skipped.
+    ''' </summary>
+    Public Sub LoadCommonActivitySettings(ByVal strFilePath As String)
+        Dim blnLoading As Boolean = LoadingProperties
+        Dim objXPathDoc As System.Xml.XPath.XPathDocument
+        Dim objXPathSearchList As System.Xml.XPath.XPathNodeIterator
+        Dim objXPathNodeIter As System.Xml.XPath.XPathNodeIterator
+        Try
+            If Not IO.File.Exists(strFilePath) Then Exit Sub
+            Dim objReaderSettings As New System.Xml.XmlReaderSettings
+            objReaderSettings.DtdProcessing = System.Xml.DtdProcessing.Ignore
+            objReaderSettings.XmlResolver = Nothing
+            Using objReader As System.Xml.XmlReader = System.Xml.XmlReader.Create(strFilePath, objReaderSettings)
+                objXPathDoc = New System.Xml.XPath.XPathDocument(objReader)
+            End Using
+
+            objXPathSearchList = objXPathDoc.CreateNavigator.SelectDescendants("CommonSettings", "Schoolhouse Technologies", True)
+            If Not objXPathSearchList.MoveNext Then Exit Sub
+
+            LoadingProperties = True
+            objXPathNodeIter = objXPathSearchList.Current.SelectChildren("Property", "Schoolhouse Technologies")
+            Do While objXPathNodeIter.MoveNext
+                Select Case objXPathNodeIter.Current.SelectSingleNode("*[local-name()='Name']").Value
+                    Case "DocumentProperties"
+                        LoadProperties(objXPathNodeIter.Current, DocumentProperties)
+                    Case "FirstPageHeader"
+                        LoadProperties(objXPathNodeIter.Current, Headers.FirstPageHeader)
+                    Case "SubPageHeader"
+                        LoadProperties(objXPathNodeIter.Current, Headers.SubPageHeader)
+                    Case "FirstPageFooter"
+                        LoadProperties(objXPathNodeIter.Current, Footers.FirstPageFooter)
+                    Case "SubPageFooter"
+                        LoadProperties(objXPathNodeIter.Current, Footers.SubPageFooter)
+                End Select
+            Loop
+        Catch ex As Exception
+            ' An unreadable file is reported by the activity's own loader.
+        Finally
+            LoadingProperties = blnLoading
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Sets each property of objProperties named by a Property child of objNode: from its Value,
+    ''' or, for a property class, from its own Property children.
+    ''' </summary>
+    Private Sub LoadProperties(ByVal objNode As System.Xml.XPath.XPathNavigator, ByVal objProperties As Object)
+        Dim objProperty As Reflection.PropertyInfo
+        Dim objValue As System.Xml.XPath.XPathNavigator
+        Dim objXPathNodeIter As System.Xml.XPath.XPathNodeIterator = objNode.SelectChildren("Property", "Schoolhouse Technologies")
+        Do While objXPathNodeIter.MoveNext
+            Try
+                objProperty = objProperties.GetType.GetProperty(objXPathNodeIter.Current.SelectSingleNode("*[local-name()='Name']").Value)
+                objValue = objXPathNodeIter.Current.SelectSingleNode("*[local-name()='Value']")
+                If objProperty Is Nothing Then
+                ElseIf objValue Is Nothing Then
+                    LoadProperties(objXPathNodeIter.Current, objProperty.GetValue(objProperties, Nothing))
+                ElseIf objProperty.CanWrite Then
+                    objProperty.SetValue(objProperties, Convert.ChangeType(objValue.Value, objProperty.PropertyType, Globalization.CultureInfo.InvariantCulture), Nothing)
+                End If
+            Catch ex As Exception
+            End Try
+        Loop
+    End Sub
+
+    ''' <summary>
+    ''' Puts a quotation or riddle picked at random from the .vqr files into the first page's
+    ''' header; with no files or entries the header keeps its text.
+    ''' </summary>
+    Public Sub GetNewQuotation()
+        Dim colQuotations As ArrayList
+        Try
+            colQuotations = FRiddleEditor.ReadAllQuotations()
+            If colQuotations.Count > 0 Then
+                Headers.FirstPageHeader.Quotation.QuotationText = CStr(colQuotations(CInt(Int(Rnd() * colQuotations.Count))))
+            End If
+        Catch ex As Exception
+            MExceptionHandler.HandleException(m_strModuleName, ex)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Fits the page to the printer. A worksheet never fitted (no PrinterName) takes the default
+    ''' printer's paper; one whose settings came from a file keeps its printer and paper while they
+    ''' are there. Orientation and margins stay, the margins raised to the printer's hard margins.
+    ''' Without a printer nothing changes, so the Letter defaults stand.
+    ''' </summary>
+    Public Sub GetPrintSettings()
+        Dim objPageSettings As PageSettings
+        Try
+            If Not MUtilities.PrinterInstalled() Then Exit Sub
+            objPageSettings = GetPrintDocument().DefaultPageSettings
+            If DocumentProperties.PrinterName = String.Empty OrElse FindPaperSize(objPageSettings.PrinterSettings) Is Nothing Then
+                objPageSettings.PaperSize = objPageSettings.PrinterSettings.DefaultPageSettings.PaperSize
+            End If
+            With objPageSettings
+                .Margins = New Margins(Math.Max(.Margins.Left, CInt(.HardMarginX)), Math.Max(.Margins.Right, CInt(.HardMarginX)), _
+                    Math.Max(.Margins.Top, CInt(.HardMarginY)), Math.Max(.Margins.Bottom, CInt(.HardMarginY)))
+            End With
+            SetPageSettings(objPageSettings)
+        Catch ex As Exception
+            MExceptionHandler.HandleException(m_strModuleName, ex)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Shows the page setup dialog on the worksheet's page settings; on OK they become the
+    ''' worksheet's and True is returned, so the caller lays the pages out again.
+    ''' </summary>
+    Public Function PageSetup() As Boolean
+        Dim objDocument As PrintDocument
+        Dim dlgPageSetup As New PageSetupDialog
+        Try
+            objDocument = GetPrintDocument()
+            dlgPageSetup.Document = objDocument
+            If dlgPageSetup.ShowDialog = DialogResult.OK Then
+                SetPageSettings(objDocument.DefaultPageSettings)
+                ActivityIsDirty = True
+                Return True
+            End If
+        Catch ex As Exception
+            MExceptionHandler.HandleException(m_strModuleName, ex)
+        End Try
+        Return False
+    End Function
+
+    ''' <summary>
+    ''' Shows the print dialog and prints every page as the preview draws it, answers included
+    ''' when they are shown.
+    ''' </summary>
+    Public Sub Print()
+        Dim objDocument As PrintDocument
+        Dim dlgPrint As New PrintDialog
+        Try
+            objDocument = GetPrintDocument()
+            dlgPrint.Document = objDocument
+            If dlgPrint.ShowDialog = DialogResult.OK Then
+                objDocument.Print()
+            End If
+        Catch ex As Exception
+            MExceptionHandler.HandleException(m_strModuleName, ex)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' A print document on the worksheet's printer (the default one if it is gone), paper, paper
+    ''' source, orientation and margins, that prints all of the pages.
+    ''' </summary>
+    Friend Function GetPrintDocument() As PrintDocument
+        Dim objDocument As New PrintDocument
+        Dim objPaperSize As PaperSize
+        Dim objPaperSource As PaperSource
+        With DocumentProperties
+            If .PrinterName <> String.Empty Then
+                objDocument.PrinterSettings.PrinterName = .PrinterName
+                If Not objDocument.PrinterSettings.IsValid Then objDocument.PrinterSettings = New PrinterSettings
+            End If
+            objDocument.DocumentName = ActivityTitle
+            objPaperSize = FindPaperSize(objDocument.PrinterSettings)
+            If objPaperSize Is Nothing Then objPaperSize = New PaperSize(.PaperName, .PaperWidth, .PaperHeight)
+            objDocument.DefaultPageSettings.PaperSize = objPaperSize
+            For Each objPaperSource In objDocument.PrinterSettings.PaperSources
+                If objPaperSource.SourceName = .PaperSource Then objDocument.DefaultPageSettings.PaperSource = objPaperSource
+            Next
+            objDocument.DefaultPageSettings.Landscape = .Landscape
+            objDocument.DefaultPageSettings.Margins = New Margins(.MarginsLeft, .MarginsRight, .MarginsTop, .MarginsBottom)
+        End With
+        AddHandler objDocument.BeginPrint, AddressOf PrintDocumentBegin
+        AddHandler objDocument.PrintPage, AddressOf PrintDocumentPage
+        Return objDocument
+    End Function
+
+    ''' <summary>
+    ''' The printer's paper of the worksheet's paper name or size, or Nothing.
+    ''' </summary>
+    Private Function FindPaperSize(ByVal objPrinterSettings As PrinterSettings) As PaperSize
+        Dim objPaperSize As PaperSize
+        For Each objPaperSize In objPrinterSettings.PaperSizes
+            If objPaperSize.PaperName = DocumentProperties.PaperName Or (objPaperSize.Width = DocumentProperties.PaperWidth And objPaperSize.Height = DocumentProperties.PaperHeight) Then
+                Return objPaperSize
+            End If
+        Next
+        Return Nothing
+    End Function
+
+    Private Sub PrintDocumentBegin(ByVal sender As Object, ByVal e As PrintEventArgs)
+        _intPrintPage = 0
+    End Sub
+
+    ''' <summary>
+    ''' Printer units are hundredths of an inch, the layout's own, so a page is drawn at zoom 1;
+    ''' the printer's origin lies at its hard margins, which are taken off.
+    ''' </summary>
+    Private Sub PrintDocumentPage(ByVal sender As Object, ByVal e As PrintPageEventArgs)
+        Try
+            PageDraw(Pages.Item(_intPrintPage), e.Graphics, CInt(e.PageSettings.HardMarginX), CInt(e.PageSettings.HardMarginY), 1, False)
+            _intPrintPage += 1
+            e.HasMorePages = _intPrintPage < Pages.Count
+        Catch ex As Exception
+            MExceptionHandler.HandleException(m_strModuleName, ex)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Takes printer, paper, orientation and margins into DocumentProperties; the bounds are the
+    ''' paper in its orientation.
+    ''' </summary>
+    Friend Sub SetPageSettings(ByVal objPageSettings As PageSettings)
+        With DocumentProperties
+            .PrinterName = objPageSettings.PrinterSettings.PrinterName
+            .PaperName = objPageSettings.PaperSize.PaperName
+            .PaperWidth = objPageSettings.PaperSize.Width
+            .PaperHeight = objPageSettings.PaperSize.Height
+            .PaperSource = objPageSettings.PaperSource.SourceName
+            .Landscape = objPageSettings.Landscape
+            .BoundsWidth = If(.Landscape, .PaperHeight, .PaperWidth)
+            .BoundsHeight = If(.Landscape, .PaperWidth, .PaperHeight)
+            .MarginsLeft = objPageSettings.Margins.Left
+            .MarginsRight = objPageSettings.Margins.Right
+            .MarginsTop = objPageSettings.Margins.Top
+            .MarginsBottom = objPageSettings.Margins.Bottom
+        End With
+    End Sub
+
+#End Region
+
+    ''' <summary>
+    ''' Lets go of the pages and the preview's Graphics.
+    ''' </summary>
+    Public Overridable Sub CloseActivity()
+        Try
+            Pages.Clear()
+            If Not PageGraphics Is Nothing Then PageGraphics.Dispose()
+            PageGraphics = Nothing
+        Catch ex As Exception
+            MExceptionHandler.HandleException(m_strModuleName, ex)
+        End Try
+    End Sub
+
+End Class
+
 Public Class CActivityCollection
     Inherits CollectionBase
 

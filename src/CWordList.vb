@@ -761,3 +761,50 @@ Public Class CWordListActivity
 #End Region
 
 End Class
+
+''' <summary>
+''' A list of words (CWordItem). The settings serialize one as their bad word list, so it keeps a
+''' public constructor, Add and an Integer indexer for XmlSerializer.
+''' </summary>
+Public Class CWordList
+    Inherits CollectionBase
+
+    Private m_strModuleName As String = "CWordList"
+
+    Public Sub Add(ByVal objWordItem As CWordItem)
+        Try
+            List.Add(objWordItem)
+        Catch ex As Exception
+            MExceptionHandler.HandleException(m_strModuleName, ex)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' An out-of-range index shows a message box instead of throwing.
+    ''' </summary>
+    Public Sub Remove(ByVal index As Integer)
+        Try
+            If index > Count - 1 Or index < 0 Then
+                System.Windows.Forms.MessageBox.Show("Index not valid!")
+            Else
+                List.RemoveAt(index)
+            End If
+        Catch ex As Exception
+            MExceptionHandler.HandleException(m_strModuleName, ex)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' After the handler runs for a bad index, the getter returns Nothing.
+    ''' </summary>
+    Default Public ReadOnly Property Item(ByVal index As Integer) As CWordItem
+        Get
+            Try
+                Return DirectCast(List(index), CWordItem)
+            Catch ex As Exception
+                MExceptionHandler.HandleException(m_strModuleName, ex)
+            End Try
+        End Get
+    End Property
+
+End Class

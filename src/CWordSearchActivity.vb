@@ -1743,12 +1743,12 @@ Public Class CWordSearchActivity
 
                     If blnYesNo Then
                         'remove spaces and punctuation
-                        Do While strModifiedWord.IndexOfAny(chrSpecial) > 0
+                        Do While strModifiedWord.IndexOfAny(chrSpecial) >= 0
                             strModifiedWord = strModifiedWord.Remove(strModifiedWord.IndexOfAny(chrSpecial), 1)
                         Loop
                     Else
                         'replace punctuation with spaces
-                        Do While strModifiedWord.IndexOfAny(chrSpecialNoSpaces) > 0
+                        Do While strModifiedWord.IndexOfAny(chrSpecialNoSpaces) >= 0
                             ' Replace swaps every copy of the found character in one step, so each
                             ' distinct punctuation mark costs only one loop pass.
                             strModifiedWord = strModifiedWord.Replace(CStr(strModifiedWord.Chars(strModifiedWord.IndexOfAny(chrSpecialNoSpaces))), " ")
@@ -1836,25 +1836,6 @@ Public Class CWordSearchActivity
                     Randomize()
                     'efficiently loop through the cell arrays looking for a place to put the word
                     For i = 0 To 16
-                        'if concat is true then exit for loop
-                        If blnConcat Then
-
-                            'flag word as placed
-                            objWordList(j).Placed = True
-                            'remove word from the unplaced word List
-                            For k = UnplacedWordList.Count - 1 To 0 Step -1
-                                ' The Placed flag and removal from UnplacedWordList happen here,
-                                ' at the top of the direction pass after the one in which
-                                ' blnConcat was set.
-                                If UnplacedWordList(k).WordNumber = objWordList(j).WordNumber Then
-                                    UnplacedWordList.Remove(k)
-                                    Exit For
-                                End If
-                            Next
-
-                            Exit For
-                        End If
-
                         'Add Randomization to the algorithm that searches each datasample for a place
                         'to put a word
                         intColumnNumber = CInt(Int(lstColumn.Items.Count * Rnd()))
@@ -1946,6 +1927,24 @@ Public Class CWordSearchActivity
 ' next random row pick in the same direction.
 ExitLoop2:
                         Next
+                        'if concat is true then exit for loop
+                        If blnConcat Then
+
+                            'flag word as placed
+                            objWordList(j).Placed = True
+                            'remove word from the unplaced word List
+                            For k = UnplacedWordList.Count - 1 To 0 Step -1
+                                ' The Placed flag and removal from UnplacedWordList happen here,
+                                ' at the end of the direction pass in which blnConcat was set,
+                                ' the last pass included.
+                                If UnplacedWordList(k).WordNumber = objWordList(j).WordNumber Then
+                                    UnplacedWordList.Remove(k)
+                                    Exit For
+                                End If
+                            Next
+
+                            Exit For
+                        End If
                     Next
                 Next
             Next

@@ -459,9 +459,10 @@ Friend Class FWorkspace
             'Attempt to close all activities.
             '************************************************************************************
             If [Global].BlockWorksheetSettingsSave = False Then
-                ' Each pass closes whichever tab is selected. When BlockWorksheetSettingsSave is
-                ' set, no activity is closed or prompted for at all.
-                For i = 0 To Activities.Count - 1
+                ' Each pass closes whichever tab is selected, one pass per tab, the Start Page
+                ' included. When BlockWorksheetSettingsSave is set, no activity is closed or
+                ' prompted for at all.
+                For i = 0 To tabWorkspace.TabPages.Count - 1
                     ' CloseActivity returns True only when the user chose Cancel or a save did not
                     ' complete. Removing the Start Page, or an error inside CloseActivity, returns
                     ' False and does not block the shutdown.

@@ -51,12 +51,12 @@ Friend Module MStart
             arg = ""
             realArg = ""
             ' Arguments are rejoined with single spaces, so a path split at its spaces is rebuilt;
-            ' the result keeps a trailing space.
+            ' the space added after the last argument is dropped below.
             For Each arg In args
                 realArg = realArg & arg & " "
             Next
             ' With no arguments, or only blank ones, OpenWithFilePath is left unset.
-            If realArg.Trim <> "" Then [Global].OpenWithFilePath = realArg
+            If realArg.Trim <> "" Then [Global].OpenWithFilePath = realArg.Remove(realArg.Length - 1)
 
             ' Start the application.
             Try

@@ -1,3 +1,6 @@
+Imports System.ComponentModel.Design
+Imports System.Drawing.Printing
+Imports System.Drawing.Drawing2D
 <System.Runtime.InteropServices.ComVisibleAttribute(False)> _
 Public Class TextEditor
     Inherits System.Drawing.Design.UITypeEditor
@@ -44,4 +47,92 @@ Public Class TextEditor
             HandleException(m_strModuleName, ex)
         End Try
     End Function
+End Class
+
+<System.Runtime.InteropServices.ComVisibleAttribute(False)> _
+Public Class EditorFont
+    Inherits System.Drawing.Design.UITypeEditor
+    Private m_strModuleName As String = "EditorFont"
+    ''' <summary>
+    ''' Created on first edit and then reused, so later edits through this editor instance share one
+    ''' FontDialog.
+    ''' </summary>
+    Private editor As FontDialog
+
+    Public Overrides Function GetEditStyle(ByVal context As System.ComponentModel.ITypeDescriptorContext) As System.Drawing.Design.UITypeEditorEditStyle
+        Return System.Drawing.Design.UITypeEditorEditStyle.Modal
+    End Function
+
+    Public Overrides Function EditValue(ByVal context As System.ComponentModel.ITypeDescriptorContext, ByVal provider As System.IServiceProvider, ByVal value As Object) As Object
+        If editor Is Nothing Then
+            editor = New FontDialog
+        End If
+        Dim strFont As String = CType(value, String)
+        ' These settings limit the dialog to existing non-vector fonts, with no simulated styles,
+        ' effects, colour or script choice.
+        editor.AllowVectorFonts = False
+        editor.AllowSimulations = False
+        editor.FontMustExist = True
+        editor.ShowEffects = False
+        editor.ShowColor = False
+        editor.AllowScriptChange = False
+        ' Create a new font from the specified string
+        editor.Font = MUtilities.GetFontFromShortString(strFont)
+        ' The dialog result is not checked; the string is rebuilt from editor.Font either way.
+        ' With no Try block here, conversion errors reach the grid.
+        editor.ShowDialog()
+        ' Set the String Value to the selected font string
+        strFont = MUtilities.GetShortStringFromFont(editor.Font)
+        Return strFont
+    End Function
+End Class
+
+<System.Runtime.InteropServices.ComVisibleAttribute(False)> _
+Public Class EditorColor
+    Inherits System.Drawing.Design.UITypeEditor
+    Private m_strModuleName As String = "EditorColor"
+    ''' <summary>
+    ''' Same lazy, reused dialog as in EditorFont.
+    ''' </summary>
+    Private editor As ColorDialog
+
+    Public Overrides Function GetEditStyle(ByVal context As System.ComponentModel.ITypeDescriptorContext) As System.Drawing.Design.UITypeEditorEditStyle
+        Return System.Drawing.Design.UITypeEditorEditStyle.Modal
+    End Function
+
+    Public Overrides Function EditValue(ByVal context As System.ComponentModel.ITypeDescriptorContext, ByVal provider As System.IServiceProvider, ByVal value As Object) As Object
+        Try
+            If editor Is Nothing Then
+                editor = New ColorDialog
+            End If
+            Dim strColor As String = CType(value, String)
+            ' Convert the string value to a color 
+            editor.Color = MUtilities.GetColorFromString(strColor)
+            editor.ShowDialog()
+            ' Convert the selected color to a string value for the property
+            strColor = MUtilities.GetStringFromColor(editor.Color)
+            Return strColor
+        Catch ex As Exception
+            HandleException(m_strModuleName, ex)
+        End Try
+    End Function
+
+    Public Overrides Function GetPaintValueSupported(ByVal context As System.ComponentModel.ITypeDescriptorContext) As Boolean
+        Return True
+    End Function
+
+    ''' <summary>
+    ''' Because GetPaintValueSupported returns True, the grid calls this to draw a colour swatch in
+    ''' e.Bounds beside the text.
+    ''' </summary>
+    Public Overrides Sub PaintValue(ByVal e As System.Drawing.Design.PaintValueEventArgs)
+        Try
+            'Draw a color filled rectangle for the value
+            Dim color As Color = MUtilities.GetColorFromString(CType(e.Value, String))
+            Dim brush As SolidBrush = New SolidBrush(color)
+            e.Graphics.FillRectangle(brush, e.Bounds)
+        Catch ex As Exception
+            HandleException(m_strModuleName, ex)
+        End Try
+    End Sub
 End Class

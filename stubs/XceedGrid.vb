@@ -1,0 +1,284 @@
+' Stand-in for Xceed.Grid: the word and clue grid of the wizard, built on DataGridView. New rows
+' are typed into the grid's last (insertion) row and committed with Enter. Only the members the
+' program's files use.
+
+Namespace Xceed.Grid
+
+    ''' <summary>
+    ''' The key is stored; nothing is checked.
+    ''' </summary>
+    Public NotInheritable Class Licenser
+
+        Public Shared LicenseKey As String
+
+    End Class
+
+    Public Enum SortDirection
+        None
+    End Enum
+
+    Public Enum AutoHeightMode
+        AutoWrap
+    End Enum
+
+#Region " Columns and cells "
+
+    ''' <summary>
+    ''' A text column. Title is its header; Initialize names it and sets its value type.
+    ''' </summary>
+    Public Class Column
+        Inherits DataGridViewTextBoxColumn
+
+        ' Stored only.
+        Public Property CanBeGrouped As Boolean
+        Public Property SortDirection As SortDirection
+        Public Property VisibleIndex As Integer
+
+        Public Property Title As String
+            Get
+                Return HeaderText
+            End Get
+            Set(ByVal Value As String)
+                HeaderText = Value
+            End Set
+        End Property
+
+        Public Property CanBeSorted As Boolean
+            Get
+                Return SortMode <> DataGridViewColumnSortMode.NotSortable
+            End Get
+            Set(ByVal Value As Boolean)
+                If Value Then
+                    SortMode = DataGridViewColumnSortMode.Automatic
+                Else
+                    SortMode = DataGridViewColumnSortMode.NotSortable
+                End If
+            End Set
+        End Property
+
+        Public Sub Initialize(ByVal fieldName As String, ByVal dataType As Type)
+            Name = fieldName
+            ValueType = dataType
+        End Sub
+
+    End Class
+
+    ''' <summary>
+    ''' A cell of a row. The cells of a grid row read and write the grid's cell; template cells
+    ''' only hold a value.
+    ''' </summary>
+    Public Class Cell
+
+        Private m_objGridCell As DataGridViewCell
+        Private m_objValue As Object
+
+        Public Sub New()
+        End Sub
+
+        Friend Sub New(ByVal objGridCell As DataGridViewCell)
+            m_objGridCell = objGridCell
+        End Sub
+
+        ''' <summary>
+        ''' Names the cell's column; the grid's columns already give each cell its place.
+        ''' </summary>
+        Public Sub Initialize(ByVal fieldName As String)
+        End Sub
+
+        Public Property Value As Object
+            Get
+                If m_objGridCell IsNot Nothing Then
+                    Return m_objGridCell.Value
+                End If
+                Return m_objValue
+            End Get
+            Set(ByVal Value As Object)
+                If m_objGridCell IsNot Nothing Then
+                    m_objGridCell.Value = Value
+                Else
+                    m_objValue = Value
+                End If
+            End Set
+        End Property
+
+    End Class
+
+    Public Class DataCell
+        Inherits Cell
+
+        Public Sub New()
+        End Sub
+
+        Friend Sub New(ByVal objGridCell As DataGridViewCell)
+            MyBase.New(objGridCell)
+        End Sub
+
+    End Class
+
+    Public Class ColumnManagerCell
+        Inherits Cell
+    End Class
+
+    Public Class InsertionCell
+        Inherits Cell
+    End Class
+
+#End Region
+
+#Region " Rows "
+
+    Public Class Row
+        Implements ISupportInitialize
+
+        Private m_colCells As New List(Of Cell)
+
+        Public ReadOnly Property Cells As List(Of Cell)
+            Get
+                Return m_colCells
+            End Get
+        End Property
+
+        Private Sub BeginInit() Implements ISupportInitialize.BeginInit
+        End Sub
+
+        Private Sub EndInit() Implements ISupportInitialize.EndInit
+        End Sub
+
+    End Class
+
+    ''' <summary>
+    ''' A committed row of the grid, or (made with New) the grid's row template.
+    ''' </summary>
+    Public Class DataRow
+        Inherits Row
+
+        Private m_objGridRow As DataGridViewRow
+
+        Public Sub New()
+        End Sub
+
+        Friend Sub New(ByVal objGridRow As DataGridViewRow)
+            m_objGridRow = objGridRow
+            For Each objGridCell As DataGridViewCell In objGridRow.Cells
+                Cells.Add(New DataCell(objGridCell))
+            Next
+        End Sub
+
+        ' Stored only.
+        Public Property AutoHeightMode As AutoHeightMode
+        Public Property ClipPartialLine As Boolean
+        Public Property FitHeightToEditors As Boolean
+
+        ''' <summary>
+        ''' Removes the row from its grid and leaves no row selected.
+        ''' </summary>
+        Public Sub Remove()
+            Dim objGrid As DataGridView = m_objGridRow.DataGridView
+            objGrid.Rows.Remove(m_objGridRow)
+            objGrid.ClearSelection()
+        End Sub
+
+    End Class
+
+    Public Class ColumnManagerRow
+        Inherits Row
+    End Class
+
+    Public Class InsertionRow
+        Inherits Row
+
+        ' Stored only.
+        Public Property BackColor As Color
+
+    End Class
+
+#End Region
+
+#Region " GridControl "
+
+    ''' <summary>
+    ''' One row is selected at a time, as a whole. Rows are not deleted by the grid itself: the
+    ''' Delete key is left to KeyUp handlers. FirstVisibleRowChanged fires when rows are added or
+    ''' removed.
+    ''' </summary>
+    Public Class GridControl
+        Inherits DataGridView
+
+        Public Event FirstVisibleRowChanged As EventHandler
+
+        Private m_colFixedHeaderRows As New List(Of Row)
+        Private m_colFooterRows As New List(Of Row)
+
+        Public Sub New()
+            MyBase.New()
+            AllowUserToAddRows = True
+            AllowUserToDeleteRows = False
+            MyBase.SelectionMode = DataGridViewSelectionMode.FullRowSelect
+            MultiSelect = False
+        End Sub
+
+        ' Stored only.
+        Public Shadows Property SelectionMode As System.Windows.Forms.SelectionMode
+        Public Property DataRowTemplate As DataRow
+        Public Property Trimming As StringTrimming
+
+        ''' <summary>
+        ''' Header rows: the column headers are always shown.
+        ''' </summary>
+        Public ReadOnly Property FixedHeaderRows As List(Of Row)
+            Get
+                Return m_colFixedHeaderRows
+            End Get
+        End Property
+
+        ''' <summary>
+        ''' Footer rows: the grid's own last row is the insertion row.
+        ''' </summary>
+        Public ReadOnly Property FooterRows As List(Of Row)
+            Get
+                Return m_colFooterRows
+            End Get
+        End Property
+
+        ''' <summary>
+        ''' The rows entered so far, without the insertion row.
+        ''' </summary>
+        Public ReadOnly Property DataRows As List(Of DataRow)
+            Get
+                Dim colRows As New List(Of DataRow)
+                For Each objGridRow As DataGridViewRow In Rows
+                    If Not objGridRow.IsNewRow Then
+                        colRows.Add(New DataRow(objGridRow))
+                    End If
+                Next
+                Return colRows
+            End Get
+        End Property
+
+        Public Shadows ReadOnly Property SelectedRows As List(Of DataRow)
+            Get
+                Dim colRows As New List(Of DataRow)
+                For Each objGridRow As DataGridViewRow In MyBase.SelectedRows
+                    If Not objGridRow.IsNewRow Then
+                        colRows.Add(New DataRow(objGridRow))
+                    End If
+                Next
+                Return colRows
+            End Get
+        End Property
+
+        Protected Overrides Sub OnRowsAdded(ByVal e As DataGridViewRowsAddedEventArgs)
+            MyBase.OnRowsAdded(e)
+            RaiseEvent FirstVisibleRowChanged(Me, EventArgs.Empty)
+        End Sub
+
+        Protected Overrides Sub OnRowsRemoved(ByVal e As DataGridViewRowsRemovedEventArgs)
+            MyBase.OnRowsRemoved(e)
+            RaiseEvent FirstVisibleRowChanged(Me, EventArgs.Empty)
+        End Sub
+
+    End Class
+
+#End Region
+
+End Namespace

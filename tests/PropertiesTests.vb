@@ -1,0 +1,151 @@
+''' <summary>
+''' The worksheet's property classes as the property grid drives them: a new worksheet from
+''' LoadActivity in a started workspace, with a word list file picked in its list. A timer answers
+''' any message box with OK, so a report cannot block a test.
+''' </summary>
+Public Class PropertiesTests
+    Implements IDisposable
+
+    Private m_objWorkspace As FWorkspace
+    Private m_tmrMessages As Windows.Forms.Timer
+    Private m_strFolder As String = Path.Combine(Path.GetTempPath(), "props " & Guid.NewGuid.ToString("N"))
+
+    Private Function NewWorksheet() As CWordSearchActivity
+        MStart.Splash = New FSplash
+        MStart.Workspace = New FWorkspace
+        m_objWorkspace = MStart.Workspace
+        MStart.Splash.Show()
+        m_objWorkspace.Show()
+        Application.DoEvents()
+        m_tmrMessages = New Windows.Forms.Timer With {.Interval = 100}
+        AddHandler m_tmrMessages.Tick, Sub()
+                                           For Each frm As Form In Application.OpenForms
+                                               For Each ctl As Control In frm.Controls
+                                                   If frm.Modal AndAlso TypeOf ctl Is Button AndAlso ctl.Text.Replace("&", "") = "OK" Then
+                                                       CType(ctl, Button).PerformClick()
+                                                       Return
+                                                   End If
+                                               Next
+                                           Next
+                                       End Sub
+        m_tmrMessages.Start()
+        m_objWorkspace.LoadActivity("Word Search")
+        Dim objActivity = CType(m_objWorkspace.ActiveActivity, CWordSearchActivity)
+
+        Directory.CreateDirectory(m_strFolder)
+        Using w As New Xml.XmlTextWriter(Path.Combine(m_strFolder, "list.vwl"), Text.Encoding.Unicode)
+            w.WriteStartElement("WordList", "Schoolhouse Technologies")
+            For Each strWord In {"apple", "banana", "cherry", "grape", "lemon", "mango"}
+                w.WriteStartElement("Item")
+                w.WriteElementString("Word", strWord)
+                w.WriteElementString("Clue", "")
+                w.WriteEndElement()
+            Next
+            w.WriteEndElement()
+        End Using
+        objActivity.Display.ShowFiles(m_strFolder)
+        objActivity.SelectDataFile("list.vwl")
+        Return objActivity
+    End Function
+
+    Private Shared Function Letters(ByVal objActivity As CWordSearchActivity) As String
+        Dim strLetters = ""
+        For Each objCell As CCell In objActivity.MyGrid.Cells
+            strLetters &= objCell.Labels(0).Text
+        Next
+        Return strLetters
+    End Function
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        If m_tmrMessages IsNot Nothing Then m_tmrMessages.Dispose()
+        If m_objWorkspace IsNot Nothing AndAlso Not m_objWorkspace.IsDisposed Then
+            For Each objActivity As CActivity In m_objWorkspace.Activities
+                objActivity.ActivityIsDirty = False
+            Next
+            m_objWorkspace.Dispose()
+        End If
+        If Directory.Exists(m_strFolder) Then Directory.Delete(m_strFolder, True)
+    End Sub
+
+    <Fact>
+    Public Sub GeneratingProperties_RebuildTheGrid()
+        Dim objActivity = NewWorksheet()
+
+        objActivity.Grid.GridRows = "10"
+        objActivity.Grid.GridColumns = "12"
+        Assert.Equal(10, objActivity.MyGrid.Rows.Count)
+        Assert.Equal(12, objActivity.MyGrid.Columns.Count)
+
+        ' The square size sets the letter font, and the coordinates font to 70 % of it.
+        objActivity.Grid.GridSquareSize = "20"
+        Assert.Equal(20.0F, objActivity.General.MyActivityFont.Size)
+        Assert.Equal(14.0F, objActivity.Coordinates.MyCoordinatesFont.Size)
+        Assert.Equal(10, objActivity.MyGrid.Rows.Count)
+    End Sub
+
+    <Fact>
+    Public Sub RefreshingProperties_ChangeThePageAndKeepTheArrangement()
+        Dim objActivity = NewWorksheet()
+        Dim strLetters = Letters(objActivity)
+        Assert.NotEqual(0, objActivity.WordSearchTable.Capsules.Count)
+        objActivity.ActivityIsDirty = False
+
+        objActivity.General.AnswerColor = MUtilities.GetStringFromColor(Color.Blue)
+        objActivity.Headers.FirstPageHeader.Title.TitleText = "Fruit"
+
+        For Each objCapsule As CCapsule In objActivity.WordSearchTable.Capsules
+            Assert.Equal(Color.Blue.ToArgb, objCapsule.Color.ToArgb)
+        Next
+        Assert.Equal("Fruit", objActivity.Pages(0).Header.Labels(4).Text)
+        Assert.Equal(strLetters, Letters(objActivity))
+        Assert.True(objActivity.ActivityIsDirty)
+    End Sub
+
+    <Fact>
+    Public Sub PropertyGrid_ShowsTheGroupsByDisplayNameInPropertyOrder()
+        Dim objActivity = NewWorksheet()
+        Dim objGrid = objActivity.Display.PropertyGrid
+        Dim objRoot As GridItem = objGrid.SelectedGridItem
+        Do While objRoot.Parent IsNot Nothing
+            objRoot = objRoot.Parent
+        Loop
+        Dim lstLabels As New List(Of String)
+        Dim objGridGroup As GridItem = Nothing
+        For Each objItem As GridItem In objRoot.GridItems
+            lstLabels.Add(objItem.Label.TrimStart(ChrW(&H200B)))
+            If lstLabels.Last = "Grid" Then objGridGroup = objItem
+        Next
+
+        Dim arrGroups() As String = {"General", "Search Directions", "Grid", "Coordinates", "Bad Word Checker", "Clues", "Word Bank"}
+        Dim intLast = -1
+        For Each strGroup In arrGroups
+            Assert.True(lstLabels.IndexOf(strGroup) > intLast, strGroup & " out of order in " & String.Join(", ", lstLabels))
+            intLast = lstLabels.IndexOf(strGroup)
+        Next
+
+        Dim lstGrid As New List(Of String)
+        For Each objItem As GridItem In objGridGroup.GridItems
+            lstGrid.Add(objItem.Label.TrimStart(ChrW(&H200B)))
+        Next
+        Assert.Equal({"Rows", "Columns", "Shape", "Square Size", "Grid Lines"}, lstGrid)
+    End Sub
+
+    <Fact>
+    Public Sub WhileLoadingProperties_SettersChangeNothingOnThePage()
+        Dim objActivity = NewWorksheet()
+        Dim strLetters = Letters(objActivity)
+        objActivity.ActivityIsDirty = False
+
+        objActivity.LoadingProperties = True
+        objActivity.Grid.GridRows = "8"
+        objActivity.Grid.GridSquareSize = "20"
+        objActivity.Headers.FirstPageHeader.Title.TitleText = "Fruit"
+        objActivity.LoadingProperties = False
+
+        Assert.Equal(strLetters, Letters(objActivity))
+        Assert.Equal(15, objActivity.MyGrid.Rows.Count)
+        Assert.NotEqual("Fruit", objActivity.Pages(0).Header.Labels(4).Text)
+        Assert.False(objActivity.ActivityIsDirty)
+    End Sub
+
+End Class
