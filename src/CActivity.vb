@@ -629,17 +629,34 @@ Public Class CActivity
         Return Nothing
     End Function
 
+    ''' <summary>
+    ''' Under Mono the CUPS landscape option turns every page after the first (measured), so there
+    ''' the paper is given turned, in portrait, instead.
+    ''' </summary>
     Private Sub PrintDocumentBegin(ByVal sender As Object, ByVal e As PrintEventArgs)
+        Dim objPageSettings As PageSettings = CType(sender, PrintDocument).DefaultPageSettings
         _intPrintPage = 0
+        If objPageSettings.Landscape And Not Type.GetType("Mono.Runtime") Is Nothing Then
+            objPageSettings.PaperSize = New PaperSize(objPageSettings.PaperSize.PaperName, objPageSettings.PaperSize.Height, objPageSettings.PaperSize.Width)
+            objPageSettings.Landscape = False
+        End If
     End Sub
 
     ''' <summary>
-    ''' Printer units are hundredths of an inch, the layout's own, so a page is drawn at zoom 1;
-    ''' the printer's origin lies at its hard margins, which are taken off.
+    ''' A page is drawn as the preview draws it, at zoom 3 into a picture that then covers the
+    ''' paper (printer units are hundredths of an inch, so that is 300 dots an inch): Mono's printer
+    ''' graphics put text in the wrong place and size, pictures in the right one. The printer's
+    ''' origin lies at its hard margins, which are taken off.
     ''' </summary>
     Private Sub PrintDocumentPage(ByVal sender As Object, ByVal e As PrintPageEventArgs)
+        Dim objBitmap As Bitmap
         Try
-            PageDraw(Pages.Item(_intPrintPage), e.Graphics, CInt(e.PageSettings.HardMarginX), CInt(e.PageSettings.HardMarginY), 1, False)
+            objBitmap = New Bitmap(DocumentProperties.BoundsWidth * 3, DocumentProperties.BoundsHeight * 3)
+            Using objGraphics As Graphics = Graphics.FromImage(objBitmap)
+                PageDraw(Pages.Item(_intPrintPage), objGraphics, 0, 0, 3, True)
+            End Using
+            e.Graphics.DrawImage(objBitmap, -e.PageSettings.HardMarginX, -e.PageSettings.HardMarginY, DocumentProperties.BoundsWidth, DocumentProperties.BoundsHeight)
+            objBitmap.Dispose()
             _intPrintPage += 1
             e.HasMorePages = _intPrintPage < Pages.Count
         Catch ex As Exception

@@ -730,7 +730,9 @@ Public Class CWordListActivity
             If Zoom < 0.3 Then Zoom = 0.5
             Display.picPage.Width = CType(DocumentProperties.BoundsWidth * Zoom, Integer)
             Display.picPage.Height = CType(DocumentProperties.BoundsHeight * Zoom, Integer)
-            Display.picPage.Image = New Bitmap(Display.picPage.Width, Display.picPage.Height, Imaging.PixelFormat.Format24bppRgb)
+            ' 32 bits a pixel: under Mono a 24-bit bitmap drawn into after it is first shown keeps
+            ' showing that first state.
+            Display.picPage.Image = New Bitmap(Display.picPage.Width, Display.picPage.Height, Imaging.PixelFormat.Format32bppRgb)
             ' PageGraphics is kept for ReDrawPage, which paints into this bitmap, so DrawPage must
             ' run first.
             PageGraphics = Graphics.FromImage(Display.picPage.Image)

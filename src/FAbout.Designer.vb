@@ -66,7 +66,7 @@ Partial Public Class FAbout
 		Me.MinimizeBox = False
 		Me.Name = "FAbout"
 		Me.ShowInTaskbar = False
-		Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterParent
+		Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
 		Me.Text = "About"
 		Me.ResumeLayout(False)
 

@@ -53,7 +53,7 @@ Partial Public Class FCalendar
 		Me.MinimizeBox = False
 		Me.Name = "FCalendar"
 		Me.ShowInTaskbar = False
-		Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterParent
+		Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
 		Me.Text = "Calendar"
 		Me.ResumeLayout(False)
 

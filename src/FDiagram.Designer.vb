@@ -56,7 +56,7 @@ Partial Public Class FDiagram
 		Me.MinimizeBox = False
 		Me.Name = "FDiagram"
 		Me.ShowInTaskbar = False
-		Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterParent
+		Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
 		Me.Text = "The Big Picture"
 		Me.ResumeLayout(False)
 

@@ -55,6 +55,7 @@ Partial Public Class FRiddleEditor
 		Me.lstFiles.Location = New System.Drawing.Point(8, 24)
 		Me.lstFiles.Name = "lstFiles"
 		Me.lstFiles.Size = New System.Drawing.Size(160, 264)
+		Me.lstFiles.Sorted = True
 		Me.lstFiles.TabIndex = 1
 		'
 		'lblItems

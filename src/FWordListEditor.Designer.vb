@@ -58,6 +58,7 @@ Partial Public Class FWordListEditor
 		Me.lstWordLists.Location = New System.Drawing.Point(8, 24)
 		Me.lstWordLists.Name = "lstWordLists"
 		Me.lstWordLists.Size = New System.Drawing.Size(160, 290)
+		Me.lstWordLists.Sorted = True
 		Me.lstWordLists.TabIndex = 1
 		'
 		'lblName
@@ -94,7 +95,7 @@ Partial Public Class FWordListEditor
 		'
 		Me.colClue.HeaderText = "Clue"
 		Me.colClue.Name = "colClue"
-		Me.colClue.Width = 230
+		Me.colClue.AutoSizeMode = System.Windows.Forms.DataGridViewAutoSizeColumnMode.Fill
 		'
 		'btnNew
 		'

@@ -1045,7 +1045,7 @@ Friend Class FWorkspace
                     If strFilePath = String.Empty Then Exit Function
                     ' A name without ".wsw" at the end gets the extension added, so every saved
                     ' worksheet has it.
-                    If Not strFilePath.EndsWith(".wsw") Then
+                    If Not strFilePath.EndsWith(".wsw", StringComparison.OrdinalIgnoreCase) Then
                         strFilePath = strFilePath & ".wsw"
                     End If
                 Case Else

@@ -390,10 +390,10 @@ Module MUtilities
             If dlgSave.ShowDialog <> DialogResult.OK Then Exit Sub
 
             objBitmap = New Bitmap(objActivity.DocumentProperties.BoundsWidth, objActivity.DocumentProperties.BoundsHeight)
-            objBitmap.SetResolution(100, 100)
             Using objGraphics As Graphics = Graphics.FromImage(objBitmap)
                 objActivity.PageDraw(objActivity.Pages.Item(objActivity.CurrentPage), objGraphics, 0, 0, 1, True)
             End Using
+            objBitmap.SetResolution(100, 100)
             objBitmap.Save(dlgSave.FileName, objFormats(dlgSave.FilterIndex - 1))
             objBitmap.Dispose()
         Catch exc As Exception

@@ -15,4 +15,16 @@ Public Class OpenPictureDialog
             HandleException(m_strModuleName, ex)
         End Try
     End Sub
+
+    ''' <summary>
+    ''' Shows the dialog set up by InitializeDialog and returns the chosen file, or the old value on
+    ''' Cancel. Mono's FileNameEditor.EditValue only throws NotImplementedException.
+    ''' </summary>
+    Public Overrides Function EditValue(ByVal context As System.ComponentModel.ITypeDescriptorContext, ByVal provider As System.IServiceProvider, ByVal value As Object) As Object
+        Using objDialog As New OpenFileDialog
+            InitializeDialog(objDialog)
+            If objDialog.ShowDialog() = DialogResult.OK Then Return objDialog.FileName
+        End Using
+        Return value
+    End Function
 End Class

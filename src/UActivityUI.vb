@@ -105,6 +105,7 @@ Public Class UActivityUI
 
             BlockClickEvents = True
             WordList.Clear()
+            CheckedListBox.BeginUpdate()
             CheckedListBox.Items.Clear()
             Do While objItems.MoveNext
                 objWordItem = New CWordItem
@@ -123,6 +124,7 @@ Public Class UActivityUI
                 intCount += 1
                 CheckedListBox.Items.Add(intCount.ToString & ". " & objWordItem.Word, True)
             Loop
+            CheckedListBox.EndUpdate()
             BlockClickEvents = False
 
             RaiseEvent LoadActivityWordList(Me, New LoadActivityWordListEventArgs(strFilePath))

@@ -167,6 +167,10 @@ Namespace Crownwood.DotNetMagic.Controls
                 Exit Sub
             End If
             m_objSelected = objPage
+            ' A hidden page must not keep the keyboard focus, or keys no longer reach the form.
+            If objOld IsNot Nothing AndAlso objOld.ContainsFocus Then
+                Me.Focus()
+            End If
             For Each objTab As TabPage In m_colPages
                 objTab.Visible = (objTab Is objPage)
                 m_colButtons(objTab).Checked = (objTab Is objPage)
@@ -196,6 +200,9 @@ Namespace Crownwood.DotNetMagic.Controls
         ''' Removing the selected page selects the one before it (or the new first one).
         ''' </summary>
         Friend Sub RemovePage(ByVal objPage As TabPage, ByVal intIndex As Integer)
+            If objPage.ContainsFocus Then
+                Me.Focus()
+            End If
             m_tsTabs.Items.Remove(m_colButtons(objPage))
             m_colButtons(objPage).Dispose()
             m_colButtons.Remove(objPage)
@@ -578,6 +585,7 @@ Namespace Crownwood.DotNetMagic.Forms
         End Enum
 
         Private m_objWizard As Crownwood.DotNetMagic.Controls.WizardControl
+        Private m_blnFinishing As Boolean
 
         Public Sub New()
             MyBase.New()
@@ -608,8 +616,10 @@ Namespace Crownwood.DotNetMagic.Forms
         Protected Overridable Sub OnFinishClick(ByVal sender As Object, ByVal e As EventArgs)
         End Sub
 
+        ''' <summary>
+        ''' Closing a modal dialog gives DialogResult.Cancel.
+        ''' </summary>
         Protected Overridable Sub OnCancelClick(ByVal sender As Object, ByVal e As EventArgs)
-            Me.DialogResult = DialogResult.Cancel
             Me.Close()
         End Sub
 
@@ -634,7 +644,23 @@ Namespace Crownwood.DotNetMagic.Forms
         End Sub
 
         Friend Sub FinishClick(ByVal sender As Object, ByVal e As EventArgs)
-            OnFinishClick(sender, e)
+            m_blnFinishing = True
+            Try
+                OnFinishClick(sender, e)
+            Finally
+                m_blnFinishing = False
+            End Try
+        End Sub
+
+        ''' <summary>
+        ''' Mono raises Closing as soon as a modal dialog's DialogResult is set, before
+        ''' OnFinishClick has finished; .NET raises it only when the dialog closes. While
+        ''' OnFinishClick runs, the dialog closes without raising it.
+        ''' </summary>
+        Protected Overrides Sub OnClosing(ByVal e As CancelEventArgs)
+            If Not m_blnFinishing Then
+                MyBase.OnClosing(e)
+            End If
         End Sub
 
         Friend Sub CancelClick(ByVal sender As Object, ByVal e As EventArgs)

@@ -51,7 +51,6 @@ Namespace PropGridX
         Public Overrides Function GetProperties(ByVal context As ITypeDescriptorContext, ByVal value As Object, ByVal attributes() As Attribute) As PropertyDescriptorCollection
             Dim pdcProperties As PropertyDescriptorCollection = TypeDescriptor.GetProperties(value, attributes)
             Dim colOrdered As New List(Of PropertyDescriptor)
-            Dim strNames() As String
 
             For Each pdProperty As PropertyDescriptor In pdcProperties
                 colOrdered.Add(pdProperty)
@@ -59,11 +58,14 @@ Namespace PropGridX
             colOrdered.Sort(Function(pdA As PropertyDescriptor, pdB As PropertyDescriptor) _
                 If(Order(pdA) <> Order(pdB), Order(pdA).CompareTo(Order(pdB)), pdcProperties.IndexOf(pdA).CompareTo(pdcProperties.IndexOf(pdB))))
 
-            ReDim strNames(colOrdered.Count - 1)
+            ' Mono's grid keeps its items sorted by label, so each label gets a prefix of
+            ' zero-width spaces, longer for earlier items, that sorts them in this order.
+            Dim arrOrdered(colOrdered.Count - 1) As PropertyDescriptor
             For intIndex As Integer = 0 To colOrdered.Count - 1
-                strNames(intIndex) = colOrdered(intIndex).Name
+                arrOrdered(intIndex) = TypeDescriptor.CreateProperty(colOrdered(intIndex).ComponentType, colOrdered(intIndex), _
+                    New DisplayNameAttribute(New String(ChrW(&H200B), colOrdered.Count - intIndex) & colOrdered(intIndex).DisplayName))
             Next
-            Return pdcProperties.Sort(strNames)
+            Return New PropertyDescriptorCollection(arrOrdered)
         End Function
 
         Private Shared Function Order(ByVal pdProperty As PropertyDescriptor) As Integer

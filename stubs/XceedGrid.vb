@@ -267,8 +267,49 @@ Namespace Xceed.Grid
             End Get
         End Property
 
+        Public Shadows Property BackColor As Color
+            Get
+                Return BackgroundColor
+            End Get
+            Set(ByVal Value As Color)
+                BackgroundColor = Value
+            End Set
+        End Property
+
+        ''' <summary>
+        ''' Enter commits the row being typed and goes back to the first cell of the insertion
+        ''' row, both while a cell is being edited and while it is not.
+        ''' </summary>
+        Protected Overrides Function ProcessDialogKey(ByVal keyData As Keys) As Boolean
+            If keyData = Keys.Enter Then
+                Return CommitToInsertionRow()
+            End If
+            Return MyBase.ProcessDialogKey(keyData)
+        End Function
+
+        Protected Overrides Function ProcessDataGridViewKey(ByVal e As KeyEventArgs) As Boolean
+            If e.KeyData = Keys.Enter Then
+                Return CommitToInsertionRow()
+            End If
+            Return MyBase.ProcessDataGridViewKey(e)
+        End Function
+
+        Private Function CommitToInsertionRow() As Boolean
+            EndEdit()
+            If NewRowIndex >= 0 AndAlso Columns.Count > 0 Then
+                CurrentCell = Rows(NewRowIndex).Cells(0)
+            End If
+            Return True
+        End Function
+
+        ' Mono raises UserAddedRow, not RowsAdded, for rows typed into the insertion row.
         Protected Overrides Sub OnRowsAdded(ByVal e As DataGridViewRowsAddedEventArgs)
             MyBase.OnRowsAdded(e)
+            RaiseEvent FirstVisibleRowChanged(Me, EventArgs.Empty)
+        End Sub
+
+        Protected Overrides Sub OnUserAddedRow(ByVal e As DataGridViewRowEventArgs)
+            MyBase.OnUserAddedRow(e)
             RaiseEvent FirstVisibleRowChanged(Me, EventArgs.Empty)
         End Sub
 

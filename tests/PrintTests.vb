@@ -89,8 +89,8 @@ Public Class PrintTests
             Assert.Equal(.PaperWidth, .BoundsHeight)
             Assert.True(.BoundsWidth > .BoundsHeight)
             Assert.NotEqual(sngLeft, objActivity.WordSearchTable.Left)
-            ' Still centred on the wider page.
-            Assert.Equal(.BoundsWidth / 2, objActivity.WordSearchTable.Left + objActivity.WordSearchTable.Width / 2, 0)
+            ' Still centred between the margins of the wider page.
+            Assert.Equal((.MarginsLeft + .BoundsWidth - .MarginsRight) / 2, objActivity.WordSearchTable.Left + objActivity.WordSearchTable.Width / 2, 0)
         End With
     End Sub
 

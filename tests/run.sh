@@ -3,6 +3,8 @@
 set -eo pipefail
 cd "$(dirname "$0")/.."
 dotnet build tests/Tests.vbproj -c Release -nologo -v q
+# The printing tests need a printer: start the stand-in (see README.md).
+sh stubs/pdf-printer.sh
 runner=$(ls -d ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48 | head -1)
 out=$(mktemp)
 set +e

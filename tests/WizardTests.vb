@@ -1,0 +1,219 @@
+''' <summary>
+''' The Word Search Wizard, driven as a user drives it: FWizard is shown modally as ShowWizard shows
+''' it, a timer clicks through its pages inside the dialog's loop, and another answers every message
+''' box with Yes and records its caption. The workspace's LoadActivityFromWizard then builds the
+''' worksheet from the returned Options. Needs Xvfb.
+''' </summary>
+Public Class WizardTests
+    Implements IDisposable
+
+    Private m_objWorkspace As FWorkspace
+    Private m_tmrMessages As Windows.Forms.Timer
+    Private m_lstMessages As New List(Of String)
+    Private m_lstPages As New List(Of String)
+    Private m_strName As String = "wizard test " & Guid.NewGuid.ToString("N").Substring(0, 8)
+
+    Private Function StartWorkspace() As FWorkspace
+        MStart.Splash = New FSplash
+        MStart.Workspace = New FWorkspace
+        m_objWorkspace = MStart.Workspace
+        MStart.Splash.Show()
+        m_objWorkspace.Show()
+        Application.DoEvents()
+        Return m_objWorkspace
+    End Function
+
+    ''' <summary>
+    ''' Shows the wizard modally and runs the steps once from a timer inside its loop. A step that
+    ''' throws cancels the wizard; the exception is thrown again once ShowDialog has returned.
+    ''' </summary>
+    Private Function RunWizard(ByVal wiz As FWizard, ByVal steps As Action) As DialogResult
+        Dim objError As Exception = Nothing
+        Dim tmrSteps As New Windows.Forms.Timer With {.Interval = 200}
+        AddHandler tmrSteps.Tick, Sub()
+                                      tmrSteps.Stop()
+                                      Try
+                                          steps()
+                                      Catch ex As Exception
+                                          objError = ex
+                                      End Try
+                                      If wiz.DialogResult = DialogResult.None Then wiz.Close()
+                                  End Sub
+        m_tmrMessages = New Windows.Forms.Timer With {.Interval = 100}
+        AddHandler m_tmrMessages.Tick, Sub()
+                                           For Each frm As Form In Application.OpenForms
+                                               For Each ctl As Control In frm.Controls
+                                                   If TypeOf ctl Is Button AndAlso ctl.Text.Replace("&", "") = "Yes" Then
+                                                       m_lstMessages.Add(frm.Text)
+                                                       CType(ctl, Button).PerformClick()
+                                                       Return
+                                                   End If
+                                               Next
+                                           Next
+                                       End Sub
+        m_tmrMessages.Start()
+        tmrSteps.Start()
+        Dim result = wiz.ShowDialog()
+        m_tmrMessages.Stop()
+        If objError IsNot Nothing Then Throw New Exception("Wizard step failed", objError)
+        Return result
+    End Function
+
+    Private Shared Function Wizard(ByVal wiz As FWizard) As Crownwood.DotNetMagic.Controls.WizardControl
+        Return CType(GetType(Crownwood.DotNetMagic.Forms.WizardDialog).GetProperty("WizardControl", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(wiz), Crownwood.DotNetMagic.Controls.WizardControl)
+    End Function
+
+    ''' <summary>Clicks the wizard button with that caption; a disabled button ignores the click.</summary>
+    Private Sub Click(ByVal ctlParent As Control, ByVal strText As String)
+        For Each ctl As Control In ctlParent.Controls
+            If TypeOf ctl Is Button AndAlso ctl.Text.Replace("&", "").Trim("<"c, ">"c, " "c) = strText Then CType(ctl, Button).PerformClick()
+            Click(ctl, strText)
+        Next
+    End Sub
+
+    ''' <summary>Clicks a button, then records the page shown and whether Next is enabled, e.g. "2-".</summary>
+    Private Sub Press(ByVal wiz As FWizard, ByVal strText As String)
+        Click(Wizard(wiz).TrailerPanel, strText)
+        Application.DoEvents()
+        m_lstPages.Add(Wizard(wiz).SelectedIndex & If(Wizard(wiz).NextButton.Enabled, "+", "-"))
+    End Sub
+
+    Private Shared Function Words(ByVal objList As CWordList) As List(Of String)
+        Dim lst As New List(Of String)
+        For Each objWord As CWordItem In objList
+            lst.Add(objWord.Word.ToUpper)
+        Next
+        lst.Sort(StringComparer.Ordinal)
+        Return lst
+    End Function
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        If m_tmrMessages IsNot Nothing Then m_tmrMessages.Dispose()
+        If m_objWorkspace IsNot Nothing AndAlso Not m_objWorkspace.IsDisposed Then
+            For Each objActivity As CActivity In m_objWorkspace.Activities
+                objActivity.ActivityIsDirty = False
+            Next
+            m_objWorkspace.Dispose()
+        End If
+        For Each strFile In Directory.GetFiles(AppSettings.WordListsFolder, m_strName & "*.vwl")
+            File.Delete(strFile)
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub NewList_IsSavedAndBecomesTheWorksheetWithTitleAndWordBank()
+        Dim w = StartWorkspace()
+        Dim wiz As New FWizard
+
+        Dim result = RunWizard(wiz, Sub()
+                                        Press(wiz, "Next")
+                                        wiz.optCreateWordList.Checked = True
+                                        Press(wiz, "Next")
+                                        wiz.txtWordListName.Text = m_strName
+                                        wiz.grdWordList.Rows.Add("APPLE", "A red fruit")
+                                        wiz.grdWordList.Rows.Add("BANANA", "A yellow fruit")
+                                        wiz.grdWordList.Rows.Add("CHERRY", "A small red fruit")
+                                        wiz.grdWordList.Rows.Add("GRAPE", "Grows in bunches")
+                                        wiz.grdWordList.CurrentCell = wiz.grdWordList.Rows(2).Cells(0)
+                                        GetType(Control).GetMethod("OnKeyUp", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(wiz.grdWordList, {New KeyEventArgs(Keys.Delete)})
+                                        Press(wiz, "Next")
+                                        wiz.txtWorksheetTitle.Text = "My Test"
+                                        wiz.chkWordBank.Checked = True
+                                        Press(wiz, "Next")
+                                        Press(wiz, "Finish")
+                                    End Sub)
+
+        Assert.Equal(DialogResult.OK, result)
+        Assert.Equal({"Delete Row(s)"}, m_lstMessages)
+        Assert.Equal(m_strName & ".vwl", wiz.Options.DataFilePath)
+        Assert.Equal("Word Search", wiz.Options.ActivityName)
+        Assert.Equal("My Test", wiz.Options.WorksheetTitle)
+        Assert.Equal(1, wiz.Options.ShowWordBank)
+        Dim doc As New Xml.XmlDocument
+        doc.Load(Path.Combine(AppSettings.WordListsFolder, wiz.Options.DataFilePath))
+        Assert.Equal("Schoolhouse Technologies", doc.DocumentElement.NamespaceURI)
+        Dim lstItems As New List(Of String)
+        For Each objItem As Xml.XmlNode In doc.DocumentElement.ChildNodes
+            lstItems.Add(objItem("Word").InnerText & "|" & objItem("Clue").InnerText)
+        Next
+        Assert.Equal({"APPLE|A red fruit", "BANANA|A yellow fruit", "GRAPE|Grows in bunches"}, lstItems)
+
+        w.LoadActivityFromWizard(wiz.Options)
+
+        Dim objActivity = CType(w.ActiveActivity, CWordSearchActivity)
+        Dim lstWords As New List(Of String) From {"APPLE", "BANANA", "GRAPE"}
+        Assert.Equal("My Test", objActivity.Headers.FirstPageHeader.Title.TitleText)
+        Assert.Equal(lstWords, Words(objActivity.PlacedWordList))
+        Assert.Equal(3, objActivity.WordSearchTable.Capsules.Count)
+        Assert.True(objActivity.MyWordBank.Visible)
+        Dim lstBank As New List(Of String)
+        For Each objRow As CRow In objActivity.MyWordBank.Table.Rows
+            For Each objLabel As CLabel In objRow.Labels
+                lstBank.Add(objLabel.Text.ToUpper)
+            Next
+        Next
+        lstBank.Sort(StringComparer.Ordinal)
+        Assert.Equal(lstWords, lstBank)
+        Assert.Equal(m_strName, objActivity.Display.lstWordLists.SelectedItem)
+    End Sub
+
+    <Fact>
+    Public Sub ExistingList_BecomesTheWorksheetsWords()
+        Dim w = StartWorkspace()
+        Directory.CreateDirectory(AppSettings.WordListsFolder)
+        File.WriteAllText(Path.Combine(AppSettings.WordListsFolder, m_strName & ".vwl"), "<WordList xmlns=""Schoolhouse Technologies""><Item><Word>lemon</Word><Clue/></Item><Item><Word>mango</Word><Clue/></Item></WordList>")
+        Dim wiz As New FWizard
+
+        Dim result = RunWizard(wiz, Sub()
+                                        Press(wiz, "Next")
+                                        wiz.optSelectWordList.Checked = True
+                                        Press(wiz, "Next")
+                                        wiz.lstWordListFiles.SelectedItem = m_strName
+                                        Press(wiz, "Next")
+                                        Press(wiz, "Next")
+                                        Press(wiz, "Finish")
+                                    End Sub)
+
+        Assert.Equal(DialogResult.OK, result)
+        Assert.Empty(m_lstMessages)
+        Assert.Equal(m_strName & ".vwl", wiz.Options.DataFilePath)
+        Assert.Equal(0, wiz.Options.ShowWordBank)
+        w.LoadActivityFromWizard(wiz.Options)
+        Dim objActivity = CType(w.ActiveActivity, CWordSearchActivity)
+        Assert.Equal({"LEMON", "MANGO"}, Words(objActivity.PlacedWordList))
+        Assert.False(objActivity.MyWordBank.Visible)
+    End Sub
+
+    ''' <summary>
+    ''' Next waits for each page's choice; Back returns the way the user came; Cancel asks and then
+    ''' returns Cancel with no list written.
+    ''' </summary>
+    <Fact>
+    Public Sub Navigation_NextWaitsForTheChoiceBackSkipsTheOtherPageCancelAsks()
+        StartWorkspace()
+        Dim wiz As New FWizard
+
+        Dim result = RunWizard(wiz, Sub()
+                                        Press(wiz, "Next")
+                                        Press(wiz, "Next")
+                                        wiz.optSelectWordList.Checked = True
+                                        Press(wiz, "Next")
+                                        Press(wiz, "Next")
+                                        Press(wiz, "Back")
+                                        wiz.optCreateWordList.Checked = True
+                                        Press(wiz, "Next")
+                                        wiz.grdWordList.Rows.Add("PLUM", "")
+                                        Press(wiz, "Next")
+                                        Press(wiz, "Back")
+                                        wiz.txtWordListName.Text = m_strName
+                                        Press(wiz, "Cancel")
+                                    End Sub)
+
+        Assert.Equal({"1-", "1-", "3-", "3-", "1+", "2-", "4+", "2+", "2+"}, m_lstPages)
+        Assert.Equal(DialogResult.Cancel, result)
+        Assert.Equal({"Word Search Worksheet Wizard"}, m_lstMessages)
+        Assert.Null(wiz.Options.ActivityName)
+        Assert.Empty(Directory.GetFiles(AppSettings.WordListsFolder, m_strName & "*.vwl"))
+    End Sub
+
+End Class
