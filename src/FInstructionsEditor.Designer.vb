@@ -39,18 +39,18 @@ Partial Public Class FInstructionsEditor
         'btnOK
         '
         Me.btnOK.DialogResult = System.Windows.Forms.DialogResult.OK
-        Me.btnOK.Location = New System.Drawing.Point(202, 186)
+        Me.btnOK.Location = New System.Drawing.Point(202, 184)
         Me.btnOK.Name = "btnOK"
-        Me.btnOK.Size = New System.Drawing.Size(90, 21)
+        Me.btnOK.Size = New System.Drawing.Size(90, 23)
         Me.btnOK.TabIndex = 1
         Me.btnOK.Text = "OK"
         '
         'btnCancel
         '
         Me.btnCancel.DialogResult = System.Windows.Forms.DialogResult.Cancel
-        Me.btnCancel.Location = New System.Drawing.Point(296, 186)
+        Me.btnCancel.Location = New System.Drawing.Point(296, 184)
         Me.btnCancel.Name = "btnCancel"
-        Me.btnCancel.Size = New System.Drawing.Size(90, 21)
+        Me.btnCancel.Size = New System.Drawing.Size(90, 23)
         Me.btnCancel.TabIndex = 2
         Me.btnCancel.Text = "Cancel"
         '

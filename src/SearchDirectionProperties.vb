@@ -8,7 +8,7 @@ Imports PropGridX
 ''' <summary>
 ''' Defines the behavior of the need word directions settings.
 ''' </summary>
-<System.ComponentModel.TypeConverterAttribute(GetType(OptionsConverter)), DescriptionAttribute("Expand to view the clues options.")> Partial Public Class [CSearchDirectionProperties]
+<System.ComponentModel.TypeConverterAttribute(GetType(OptionsConverter)), DescriptionAttribute("Expand to view the search direction options.")> Partial Public Class [CSearchDirectionProperties]
   Inherits CPropertiesBase
 
 #Region " Class Constants and Variables "
@@ -124,7 +124,7 @@ Imports PropGridX
       PropGridX.DisplayName("NE to SW"),
       Editor(GetType(ArrowNEtoSW), GetType(UITypeEditor)),
       Browsable(False),
-      DescriptionAttribute("Indicates whether words are placed in a Northwest to Southeast direction."), PropertyOrder(3)>
+      DescriptionAttribute("Indicates whether words are placed in a Northeast to Southwest direction."), PropertyOrder(3)>
   Public Property SearchNEtoSW() As String
     Get
       Return _searchNEtoSW
