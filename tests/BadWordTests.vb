@@ -15,8 +15,7 @@ Public Class BadWordTests
     Private Shared Function CheckLines(ByVal ParamArray strLines() As String) As String
         Dim objActivity As New CWordSearchActivity
         Dim objColumn As New CColumn
-        Dim strMessage As String = Nothing
-        Dim tmr As New Windows.Forms.Timer With {.Interval = 100}
+        Dim lstTexts As New List(Of String)
 
         For Each strLine As String In strLines
             Dim objRow As New CRow
@@ -31,22 +30,10 @@ Public Class BadWordTests
         objActivity.BadWordChecker.BadWordCheck = "Yes"
         objActivity.LoadingProperties = False
 
-        ' The message box's text is not a control, so it is read from the form's string fields.
-        AddHandler tmr.Tick, Sub()
-                                 For Each frm As Form In Application.OpenForms
-                                     For Each objField In frm.GetType.GetFields(Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
-                                         If objField.FieldType Is GetType(String) AndAlso CStr(objField.GetValue(frm)) Like "*found in activity*" Then
-                                             strMessage = CStr(objField.GetValue(frm))
-                                             frm.Close()
-                                             Return
-                                         End If
-                                     Next
-                                 Next
-                             End Sub
-        tmr.Start()
+        Dim tmr = AnswerMessages("OK", New List(Of String), lstTexts)
         objActivity.BadWordCheck()
-        tmr.Stop()
-        Return strMessage
+        tmr.Dispose()
+        Return lstTexts.FirstOrDefault
     End Function
 
     <Fact>

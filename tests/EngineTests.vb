@@ -7,67 +7,16 @@
 Public Class EngineTests
     Implements IDisposable
 
-    Private m_objWorkspace As FWorkspace
-    Private m_tmrMessages As Windows.Forms.Timer
     Private m_lstMessages As New List(Of String)
-    Private m_strFolder As String = Path.Combine(Path.GetTempPath(), "engine " & Guid.NewGuid.ToString("N"))
+    Private m_strFolder As String = TempFolder()
 
-    Private Shared ReadOnly Fruits As String() = {"apple", "banana", "cherry", "grape", "lemon", "mango", "peach", "plum"}
+    Private Shared ReadOnly Fruits As String() = FruitWords.Take(8).ToArray
 
-    ''' <summary>
-    ''' A new worksheet in a started workspace; with words ("word" or "word|clue") it picks a word
-    ''' list file holding them.
-    ''' </summary>
+    ''' <summary>A new worksheet in a started workspace, picking a word list file with the words ("word" or "word|clue").</summary>
     Private Function NewWorksheet(ByVal ParamArray arrWords() As String) As CWordSearchActivity
-        MStart.Splash = New FSplash
-        MStart.Workspace = New FWorkspace
-        m_objWorkspace = MStart.Workspace
-        MStart.Splash.Show()
-        m_objWorkspace.Show()
-        Application.DoEvents()
-        m_tmrMessages = New Windows.Forms.Timer With {.Interval = 100}
-        AddHandler m_tmrMessages.Tick, Sub()
-                                           For Each frm As Form In Application.OpenForms
-                                               For Each ctl As Control In frm.Controls
-                                                   If TypeOf ctl Is Button AndAlso ctl.Text.Replace("&", "") = "OK" AndAlso frm.Modal Then
-                                                       m_lstMessages.Add(frm.Text)
-                                                       CType(ctl, Button).PerformClick()
-                                                       Return
-                                                   End If
-                                               Next
-                                           Next
-                                       End Sub
-        m_tmrMessages.Start()
-        m_objWorkspace.LoadActivity("Word Search")
-        Dim objActivity = CType(m_objWorkspace.ActiveActivity, CWordSearchActivity)
-        If arrWords.Length > 0 Then
-            WriteWordList(Path.Combine(m_strFolder, "list.vwl"), arrWords)
-            objActivity.Display.ShowFiles(m_strFolder)
-            objActivity.SelectDataFile("list.vwl")
-        End If
-        Return objActivity
+        AnswerMessages("OK", m_lstMessages)
+        Return TestSupport.NewWorksheet(m_strFolder, arrWords)
     End Function
-
-    ''' <summary>Writes a word list file as the wizard does.</summary>
-    Private Shared Sub WriteWordList(ByVal strPath As String, ByVal arrWords() As String)
-        Directory.CreateDirectory(Path.GetDirectoryName(strPath))
-        Using w As New Xml.XmlTextWriter(strPath, Text.Encoding.Unicode)
-            w.Formatting = Xml.Formatting.Indented
-            w.Indentation = 4
-            w.WriteStartDocument()
-            w.WriteStartElement("WordList", "Schoolhouse Technologies")
-            For Each strItem In arrWords
-                w.WriteStartElement("Item")
-                w.WriteElementString("Word", strItem.Split("|"c)(0))
-                w.WriteElementString("Level", "")
-                w.WriteElementString("Classification", "")
-                w.WriteElementString("Clue", If(strItem.Contains("|"), strItem.Split("|"c)(1), ""))
-                w.WriteEndElement()
-            Next
-            w.WriteEndElement()
-            w.WriteEndDocument()
-        End Using
-    End Sub
 
     ''' <summary>
     ''' The letters of the table from the capsule's start cell to its end cell, lower case; checks
@@ -97,19 +46,6 @@ Public Class EngineTests
         Return lst
     End Function
 
-    Private Shared Function Letters(ByVal objActivity As CWordSearchActivity) As String
-        Dim strLetters = ""
-        For Each objCell As CCell In objActivity.MyGrid.Cells
-            strLetters &= objCell.Labels(0).Text
-        Next
-        Return strLetters
-    End Function
-
-    ''' <summary>Calls a private routine of the workspace, as its menu items do.</summary>
-    Private Sub Run(ByVal strName As String)
-        GetType(FWorkspace).GetMethod(strName, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(m_objWorkspace, Nothing)
-    End Sub
-
     Private Shared Function PlacedWords(ByVal objActivity As CWordSearchActivity) As List(Of String)
         Dim lst As New List(Of String)
         For Each objWord As CWordItem In objActivity.PlacedWordList
@@ -119,15 +55,8 @@ Public Class EngineTests
     End Function
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        If m_tmrMessages IsNot Nothing Then m_tmrMessages.Dispose()
         [Global].ShowAnswers = False
-        If m_objWorkspace IsNot Nothing AndAlso Not m_objWorkspace.IsDisposed Then
-            For Each objActivity As CActivity In m_objWorkspace.Activities
-                objActivity.ActivityIsDirty = False
-            Next
-            m_objWorkspace.Dispose()
-        End If
-        If Directory.Exists(m_strFolder) Then Directory.Delete(m_strFolder, True)
+        CleanUp(m_strFolder)
     End Sub
 
     <Fact>
@@ -202,11 +131,7 @@ Public Class EngineTests
 
     <Fact>
     Public Sub ClueListThatDoesNotFit_GoesOnNewPagesThatCanBeShown()
-        Dim lstWords As New List(Of String)
-        For Each strWord In {"apple", "banana", "cherry", "grape", "lemon", "mango", "peach", "plum", "kiwi", "lime", "pear", "fig", "date", "melon", "olive", "guava", "papaya", "quince", "berry", "prune"}
-            lstWords.Add(strWord & "|" & "a clue long enough to wrap over four or five lines of the half-page column it is set in, so that twenty of them take more room than the page has left under the grid")
-        Next
-        Dim objActivity = NewWorksheet(lstWords.ToArray)
+        Dim objActivity = NewWorksheet(CluedFruits(20))
         Assert.Equal(1, objActivity.Pages.Count)
 
         objActivity.Clues.CluesVisible = "Yes"

@@ -5,35 +5,17 @@
 Public Class FilesTests
     Implements IDisposable
 
-    Private m_objWorkspace As FWorkspace
-    Private m_strFolder As String = Path.Combine(Path.GetTempPath(), "files test " & Guid.NewGuid.ToString("N"))
+    Private m_strFolder As String = TempFolder()
     Private m_strWordList As String
-    Private m_intMessages As Integer
 
-    Private Function StartWorkspace() As FWorkspace
+    Public Sub New()
         [Global].BlockWorksheetSettingsSave = False
-        MStart.Splash = New FSplash
-        MStart.Workspace = New FWorkspace
-        m_objWorkspace = MStart.Workspace
-        MStart.Splash.Show()
-        m_objWorkspace.Show()
-        Application.DoEvents()
-        Directory.CreateDirectory(m_strFolder)
-        Return m_objWorkspace
-    End Function
-
-    Private Shared Function Run(ByVal w As FWorkspace, ByVal strName As String, ByVal ParamArray args() As Object) As Object
-        Return GetType(FWorkspace).GetMethod(strName, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(w, args)
-    End Function
+    End Sub
 
     ''' <summary>A new worksheet from the menu, given a word list as the list box does.</summary>
     Private Function NewWorksheet(ByVal w As FWorkspace, ByVal ParamArray strWords() As String) As CWordSearchActivity
         m_strWordList = Path.Combine(AppSettings.WordListsFolder, "files test.vwl")
-        Dim objXml As New Text.StringBuilder("<WordList xmlns=""Schoolhouse Technologies"">")
-        For Each strWord In strWords
-            objXml.Append("<Item><Word>" & strWord & "</Word><Level/><Classification/><Clue>" & strWord & "?</Clue></Item>")
-        Next
-        File.WriteAllText(m_strWordList, objXml.Append("</WordList>").ToString)
+        WriteWordList(m_strWordList, Array.ConvertAll(strWords, Function(s) s & "|" & s & "?"))
         w.NewActivity()
         Dim objActivity = CType(w.ActiveActivity, CWordSearchActivity)
         objActivity.SelectDataFile("files test.vwl")
@@ -50,28 +32,8 @@ Public Class FilesTests
         Return lst
     End Function
 
-    ''' <summary>Message boxes shown meanwhile are closed with OK and counted.</summary>
-    Private Function AnswerOK() As Windows.Forms.Timer
-        Dim tmr As New Windows.Forms.Timer With {.Interval = 100}
-        AddHandler tmr.Tick, Sub()
-                                 For Each frm As Form In Application.OpenForms
-                                     For Each ctl As Control In frm.Controls
-                                         If TypeOf ctl Is Button AndAlso ctl.Text.Replace("&", "") = "OK" AndAlso Not TypeOf frm Is FOptions Then
-                                             m_intMessages += 1
-                                             CType(ctl, Button).PerformClick()
-                                             Return
-                                         End If
-                                     Next
-                                 Next
-                             End Sub
-        tmr.Start()
-        Return tmr
-    End Function
-
     Public Sub Dispose() Implements IDisposable.Dispose
-        If m_objWorkspace IsNot Nothing AndAlso Not m_objWorkspace.IsDisposed Then m_objWorkspace.Dispose()
-        If m_strWordList IsNot Nothing Then File.Delete(m_strWordList)
-        If Directory.Exists(m_strFolder) Then Directory.Delete(m_strFolder, True)
+        CleanUp(m_strWordList, m_strFolder)
         [Global].BlockWorksheetSettingsSave = False
     End Sub
 
@@ -95,7 +57,7 @@ Public Class FilesTests
         Dim strFile = Path.Combine(m_strFolder, "round trip.wsw")
 
         Assert.True(a.SaveDataToXML(strFile, False))
-        Run(w, "OpenActivity", strFile)
+        Run("OpenActivity", strFile)
 
         Dim b = CType(w.ActiveActivity, CWordSearchActivity)
         Assert.NotSame(a, b)
@@ -134,11 +96,12 @@ Public Class FilesTests
         Dim strFile = Path.Combine(m_strFolder, "other.wsw")
         File.WriteAllText(strFile, strXml)
 
-        Dim tmr = AnswerOK()
-        Run(w, "OpenActivity", strFile)
+        Dim lstMessages As New List(Of String)
+        Dim tmr = AnswerMessages("OK", lstMessages)
+        Run("OpenActivity", strFile)
         tmr.Dispose()
 
-        Assert.Equal(1, m_intMessages)
+        Assert.Equal(1, lstMessages.Count)
         Assert.Equal(intTabs, w.tabWorkspace.TabPages.Count)
         Assert.Equal(0, w.Activities.Count)
     End Sub
@@ -155,7 +118,7 @@ Public Class FilesTests
         a.Grid.GridRows = "11"
         a.Headers.FirstPageHeader.HeaderVisible = "No"
         a.ActivityIsDirty = False
-        Run(w, "CloseActivity")
+        Run("CloseActivity")
 
         w.NewActivity()
         Dim b = CType(w.ActiveActivity, CWordSearchActivity)
@@ -169,7 +132,7 @@ Public Class FilesTests
         frm.btnOK.PerformClick()
         Assert.False(File.Exists(strDefaults))
         b.ActivityIsDirty = False
-        Run(w, "CloseActivity")
+        Run("CloseActivity")
         Assert.False(File.Exists(strDefaults))
     End Sub
 

@@ -6,47 +6,17 @@
 Public Class PrintTests
     Implements IDisposable
 
-    Private m_objWorkspace As FWorkspace
-    Private m_strFolder As String = Path.Combine(Path.GetTempPath(), "print " & Guid.NewGuid.ToString("N"))
+    Private m_strFolder As String = TempFolder()
 
-    Private Shared ReadOnly Words As String() = {"apple", "banana", "cherry", "grape", "lemon", "mango", "peach", "plum", "kiwi", "lime", "pear", "fig", "date", "melon", "olive", "guava", "papaya", "quince", "berry", "prune"}
-
-    ''' <summary>A new worksheet whose word list has a long clue for each word.</summary>
+    ''' <summary>A new worksheet whose word list has a long clue for each word, clues shown.</summary>
     Private Function NewWorksheet(ByVal intWords As Integer) As CWordSearchActivity
-        MStart.Splash = New FSplash
-        MStart.Workspace = New FWorkspace
-        m_objWorkspace = MStart.Workspace
-        MStart.Splash.Show()
-        m_objWorkspace.Show()
-        Application.DoEvents()
-        m_objWorkspace.LoadActivity("Word Search")
-        Dim objActivity = CType(m_objWorkspace.ActiveActivity, CWordSearchActivity)
-
-        Directory.CreateDirectory(m_strFolder)
-        Using w As New Xml.XmlTextWriter(Path.Combine(m_strFolder, "list.vwl"), Text.Encoding.Unicode)
-            w.WriteStartElement("WordList", "Schoolhouse Technologies")
-            For i = 0 To intWords - 1
-                w.WriteStartElement("Item")
-                w.WriteElementString("Word", Words(i))
-                w.WriteElementString("Clue", "a clue long enough to wrap over several lines of the column it is set in, so that many of them need more room than one page has")
-                w.WriteEndElement()
-            Next
-            w.WriteEndElement()
-        End Using
-        objActivity.Display.ShowFiles(m_strFolder)
-        objActivity.SelectDataFile("list.vwl")
+        Dim objActivity = TestSupport.NewWorksheet(m_strFolder, CluedFruits(intWords))
         objActivity.Clues.CluesVisible = "Yes"
         Return objActivity
     End Function
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        If m_objWorkspace IsNot Nothing AndAlso Not m_objWorkspace.IsDisposed Then
-            For Each objActivity As CActivity In m_objWorkspace.Activities
-                objActivity.ActivityIsDirty = False
-            Next
-            m_objWorkspace.Dispose()
-        End If
-        If Directory.Exists(m_strFolder) Then Directory.Delete(m_strFolder, True)
+        CleanUp(m_strFolder)
     End Sub
 
     <Fact>

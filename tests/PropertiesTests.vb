@@ -6,65 +6,15 @@
 Public Class PropertiesTests
     Implements IDisposable
 
-    Private m_objWorkspace As FWorkspace
-    Private m_tmrMessages As Windows.Forms.Timer
-    Private m_strFolder As String = Path.Combine(Path.GetTempPath(), "props " & Guid.NewGuid.ToString("N"))
+    Private m_strFolder As String = TempFolder()
 
     Private Function NewWorksheet() As CWordSearchActivity
-        MStart.Splash = New FSplash
-        MStart.Workspace = New FWorkspace
-        m_objWorkspace = MStart.Workspace
-        MStart.Splash.Show()
-        m_objWorkspace.Show()
-        Application.DoEvents()
-        m_tmrMessages = New Windows.Forms.Timer With {.Interval = 100}
-        AddHandler m_tmrMessages.Tick, Sub()
-                                           For Each frm As Form In Application.OpenForms
-                                               For Each ctl As Control In frm.Controls
-                                                   If frm.Modal AndAlso TypeOf ctl Is Button AndAlso ctl.Text.Replace("&", "") = "OK" Then
-                                                       CType(ctl, Button).PerformClick()
-                                                       Return
-                                                   End If
-                                               Next
-                                           Next
-                                       End Sub
-        m_tmrMessages.Start()
-        m_objWorkspace.LoadActivity("Word Search")
-        Dim objActivity = CType(m_objWorkspace.ActiveActivity, CWordSearchActivity)
-
-        Directory.CreateDirectory(m_strFolder)
-        Using w As New Xml.XmlTextWriter(Path.Combine(m_strFolder, "list.vwl"), Text.Encoding.Unicode)
-            w.WriteStartElement("WordList", "Schoolhouse Technologies")
-            For Each strWord In {"apple", "banana", "cherry", "grape", "lemon", "mango"}
-                w.WriteStartElement("Item")
-                w.WriteElementString("Word", strWord)
-                w.WriteElementString("Clue", "")
-                w.WriteEndElement()
-            Next
-            w.WriteEndElement()
-        End Using
-        objActivity.Display.ShowFiles(m_strFolder)
-        objActivity.SelectDataFile("list.vwl")
-        Return objActivity
-    End Function
-
-    Private Shared Function Letters(ByVal objActivity As CWordSearchActivity) As String
-        Dim strLetters = ""
-        For Each objCell As CCell In objActivity.MyGrid.Cells
-            strLetters &= objCell.Labels(0).Text
-        Next
-        Return strLetters
+        AnswerMessages("OK", New List(Of String))
+        Return TestSupport.NewWorksheet(m_strFolder, FruitWords.Take(6).ToArray)
     End Function
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        If m_tmrMessages IsNot Nothing Then m_tmrMessages.Dispose()
-        If m_objWorkspace IsNot Nothing AndAlso Not m_objWorkspace.IsDisposed Then
-            For Each objActivity As CActivity In m_objWorkspace.Activities
-                objActivity.ActivityIsDirty = False
-            Next
-            m_objWorkspace.Dispose()
-        End If
-        If Directory.Exists(m_strFolder) Then Directory.Delete(m_strFolder, True)
+        CleanUp(m_strFolder)
     End Sub
 
     <Fact>

@@ -5,12 +5,8 @@
 Public Class QuotationTests
     Implements IDisposable
 
-    Private m_strFolder As String = Path.Combine(Path.GetTempPath(), "quotes test " & Guid.NewGuid.ToString("N"))
+    Private m_strFolder As String = TempFolder()
     Private m_strMyDocuments As String = MUtilities.MyDocumentsFolder
-
-    Public Sub New()
-        Directory.CreateDirectory(m_strFolder)
-    End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
         MUtilities.MyDocumentsFolder = m_strMyDocuments

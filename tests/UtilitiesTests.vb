@@ -112,8 +112,7 @@ Public Class UtilitiesTests
     ''' </summary>
     Private Sub WithSettingsFolder(ByVal test As Action(Of String))
         Dim strOldFolder As String = MUtilities.ApplicationDataFolder
-        Dim strFolder As String = Path.Combine(Path.GetTempPath, Path.GetRandomFileName)
-        Directory.CreateDirectory(strFolder)
+        Dim strFolder As String = TempFolder()
         Try
             MUtilities.ApplicationDataFolder = strFolder
             test(strFolder & "\appsettings.xml")

@@ -7,21 +7,9 @@
 Public Class WizardTests
     Implements IDisposable
 
-    Private m_objWorkspace As FWorkspace
-    Private m_tmrMessages As Windows.Forms.Timer
     Private m_lstMessages As New List(Of String)
     Private m_lstPages As New List(Of String)
     Private m_strName As String = "wizard test " & Guid.NewGuid.ToString("N").Substring(0, 8)
-
-    Private Function StartWorkspace() As FWorkspace
-        MStart.Splash = New FSplash
-        MStart.Workspace = New FWorkspace
-        m_objWorkspace = MStart.Workspace
-        MStart.Splash.Show()
-        m_objWorkspace.Show()
-        Application.DoEvents()
-        Return m_objWorkspace
-    End Function
 
     ''' <summary>
     ''' Shows the wizard modally and runs the steps once from a timer inside its loop. A step that
@@ -39,22 +27,10 @@ Public Class WizardTests
                                       End Try
                                       If wiz.DialogResult = DialogResult.None Then wiz.Close()
                                   End Sub
-        m_tmrMessages = New Windows.Forms.Timer With {.Interval = 100}
-        AddHandler m_tmrMessages.Tick, Sub()
-                                           For Each frm As Form In Application.OpenForms
-                                               For Each ctl As Control In frm.Controls
-                                                   If TypeOf ctl Is Button AndAlso ctl.Text.Replace("&", "") = "Yes" Then
-                                                       m_lstMessages.Add(frm.Text)
-                                                       CType(ctl, Button).PerformClick()
-                                                       Return
-                                                   End If
-                                               Next
-                                           Next
-                                       End Sub
-        m_tmrMessages.Start()
+        Dim tmrMessages = AnswerMessages("Yes", m_lstMessages)
         tmrSteps.Start()
         Dim result = wiz.ShowDialog()
-        m_tmrMessages.Stop()
+        tmrMessages.Stop()
         If objError IsNot Nothing Then Throw New Exception("Wizard step failed", objError)
         Return result
     End Function
@@ -88,16 +64,7 @@ Public Class WizardTests
     End Function
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        If m_tmrMessages IsNot Nothing Then m_tmrMessages.Dispose()
-        If m_objWorkspace IsNot Nothing AndAlso Not m_objWorkspace.IsDisposed Then
-            For Each objActivity As CActivity In m_objWorkspace.Activities
-                objActivity.ActivityIsDirty = False
-            Next
-            m_objWorkspace.Dispose()
-        End If
-        For Each strFile In Directory.GetFiles(AppSettings.WordListsFolder, m_strName & "*.vwl")
-            File.Delete(strFile)
-        Next
+        CleanUp(Directory.GetFiles(AppSettings.WordListsFolder, m_strName & "*.vwl"))
     End Sub
 
     <Fact>
@@ -160,8 +127,7 @@ Public Class WizardTests
     <Fact>
     Public Sub ExistingList_BecomesTheWorksheetsWords()
         Dim w = StartWorkspace()
-        Directory.CreateDirectory(AppSettings.WordListsFolder)
-        File.WriteAllText(Path.Combine(AppSettings.WordListsFolder, m_strName & ".vwl"), "<WordList xmlns=""Schoolhouse Technologies""><Item><Word>lemon</Word><Clue/></Item><Item><Word>mango</Word><Clue/></Item></WordList>")
+        WriteWordList(Path.Combine(AppSettings.WordListsFolder, m_strName & ".vwl"), {"lemon", "mango"})
         Dim wiz As New FWizard
 
         Dim result = RunWizard(wiz, Sub()

@@ -6,24 +6,6 @@
 Public Class WorkspaceTests
     Implements IDisposable
 
-    Private m_objWorkspace As FWorkspace
-    Private m_intPrompts As Integer
-
-    Private Function StartWorkspace() As FWorkspace
-        MStart.Splash = New FSplash
-        MStart.Workspace = New FWorkspace
-        m_objWorkspace = MStart.Workspace
-        MStart.Splash.Show()
-        m_objWorkspace.Show()
-        Application.DoEvents()
-        Return m_objWorkspace
-    End Function
-
-    ''' <summary>Calls a private routine of the workspace, as its menu items do.</summary>
-    Private Shared Function Run(ByVal w As FWorkspace, ByVal strName As String) As Object
-        Return GetType(FWorkspace).GetMethod(strName, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(w, Nothing)
-    End Function
-
     Private Shared Function Titles(ByVal w As FWorkspace) As List(Of String)
         Dim lst As New List(Of String)
         For Each tab As Crownwood.DotNetMagic.Controls.TabPage In w.tabWorkspace.TabPages
@@ -32,29 +14,8 @@ Public Class WorkspaceTests
         Return lst
     End Function
 
-    ''' <summary>
-    ''' Answers every save prompt (a modal MessageBox) with No, from a timer that ticks inside the
-    ''' prompt's own message loop, and counts the prompts.
-    ''' </summary>
-    Private Function AnswerNo() As Windows.Forms.Timer
-        Dim tmr As New Windows.Forms.Timer With {.Interval = 100}
-        AddHandler tmr.Tick, Sub()
-                                 For Each frm As Form In Application.OpenForms
-                                     For Each ctl As Control In frm.Controls
-                                         If TypeOf ctl Is Button AndAlso ctl.Text.Replace("&", "") = "No" Then
-                                             m_intPrompts += 1
-                                             CType(ctl, Button).PerformClick()
-                                             Return
-                                         End If
-                                     Next
-                                 Next
-                             End Sub
-        tmr.Start()
-        Return tmr
-    End Function
-
     Public Sub Dispose() Implements IDisposable.Dispose
-        If m_objWorkspace IsNot Nothing AndAlso Not m_objWorkspace.IsDisposed Then m_objWorkspace.Dispose()
+        CleanUp()
     End Sub
 
     <Fact>
@@ -85,7 +46,7 @@ Public Class WorkspaceTests
         Dim objSecond = w.ActiveActivity
         objSecond.ActivityIsDirty = False
 
-        Run(w, "CloseActivity")
+        Run("CloseActivity")
 
         Assert.DoesNotContain(objSecond.ActivityTitle, Titles(w))
         Assert.Equal(1, w.Activities.Count)
@@ -95,9 +56,8 @@ Public Class WorkspaceTests
 
     <Fact>
     Public Sub CommandLinePath_WithSpaces_IsOpened()
-        Dim strFolder = Path.Combine(Path.GetTempPath(), "shell test " & Guid.NewGuid.ToString("N"))
+        Dim strFolder = TempFolder()
         Dim strFile = Path.Combine(strFolder, "My Sheet.wsw")
-        Directory.CreateDirectory(strFolder)
         Dim w = StartWorkspace()
         w.NewActivity()
         Assert.True(w.ActiveActivity.SaveDataToXML(strFile, False))
@@ -121,7 +81,6 @@ Public Class WorkspaceTests
                              End Sub
         MStart.Splash = New FSplash
         MStart.Workspace = New FWorkspace
-        m_objWorkspace = MStart.Workspace
         tmr.Start()
         MStart.Main(strFile.Split(" "c))
         tmr.Dispose()
@@ -138,14 +97,16 @@ Public Class WorkspaceTests
         For Each objActivity As CActivity In w.Activities
             objActivity.ActivityIsDirty = True
         Next
-        Run(w, "ShowStartPage")
+        Run("ShowStartPage")
         Assert.Equal("Start Page", w.tabWorkspace.SelectedTab.Title)
 
-        Dim tmr = AnswerNo()
+        ' Every save prompt (a modal MessageBox) is answered with No.
+        Dim lstPrompts As New List(Of String)
+        Dim tmr = AnswerMessages("No", lstPrompts)
         w.Close()
         tmr.Dispose()
 
-        Assert.Equal(2, m_intPrompts)
+        Assert.Equal(2, lstPrompts.Count)
         Assert.Equal(0, w.Activities.Count)
     End Sub
 
