@@ -5,7 +5,8 @@ cd "$(dirname "$0")/.."
 dotnet build tests/Tests.vbproj -c Release -nologo -v q
 # The printing tests need a printer: start the stand-in (see README.md).
 sh stubs/pdf-printer.sh
-runner=$(ls -d ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48 | head -1)
+packages=$(dotnet nuget locals global-packages -l | sed "s/^global-packages: //")
+runner="${packages%/}/xunit.runner.console/2.9.3/tools/net48"
 out=$(mktemp)
 set +e
 MONO_IOMAP=all xvfb-run -a mono "$runner/xunit.console.exe" tests/bin/Release/net48/Tests.dll -parallel none -noshadow "$@" 2>&1 | tee "$out"
