@@ -41,8 +41,8 @@ Public Class CCapsule
         End Set
     End Property
     ''' <summary>
-    ''' Side lines, centre line and end curves in screen units, set by GetCapsuleDimensions and
-    ''' GetLineDimensions.
+    ''' Side lines and end curves, set by GetCapsuleDimensions, and centre line, set by
+    ''' GetLineDimensions, in screen units.
     ''' </summary>
     Public ReadOnly Property LineL() As CLine
         Get
@@ -93,7 +93,6 @@ Public Class CCapsule
     Public Sub GetCapsuleDimensions(ByVal sngZoom As Single, ByVal intLeftOffSet As Integer, ByVal intTopOffSet As Integer)
         Dim sngX1, sngY1, sngX2, sngY2, sngDX, sngDY, sngLength, sngR, sngNX, sngNY, sngK As Single
         Try
-            GetLineDimensions(sngZoom, intLeftOffSet, intTopOffSet)
             sngX1 = X1 * sngZoom - intLeftOffSet
             sngY1 = Y1 * sngZoom - intTopOffSet
             sngX2 = X2 * sngZoom - intLeftOffSet

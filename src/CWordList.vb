@@ -773,6 +773,33 @@ Public Class CWordList
 
     Private m_strModuleName As String = "CWordList"
 
+    ''' <summary>
+    ''' The words and clues of a word list file (.vwl: root WordList, one Item per word with Word,
+    ''' Level, Classification and Clue), in file order.
+    ''' </summary>
+    Friend Shared Function ReadFile(ByVal strFilePath As String) As CWordList
+        Dim colWords As New CWordList
+        Dim objWordItem As CWordItem
+        Dim objItems As System.Xml.XPath.XPathNodeIterator
+        Dim objChildren As System.Xml.XPath.XPathNodeIterator
+
+        objItems = New System.Xml.XPath.XPathDocument(strFilePath).CreateNavigator.SelectDescendants("Item", "Schoolhouse Technologies", False)
+        Do While objItems.MoveNext
+            objWordItem = New CWordItem
+            objChildren = objItems.Current.SelectChildren(System.Xml.XPath.XPathNodeType.Element)
+            Do While objChildren.MoveNext
+                Select Case objChildren.Current.Name
+                    Case "Word"
+                        objWordItem.Word = objChildren.Current.Value
+                    Case "Clue"
+                        objWordItem.Clue = objChildren.Current.Value
+                End Select
+            Loop
+            colWords.Add(objWordItem)
+        Loop
+        Return colWords
+    End Function
+
     Public Sub Add(ByVal objWordItem As CWordItem)
         Try
             List.Add(objWordItem)

@@ -26,12 +26,11 @@ Partial Public Class FWordListEditor
 	''' Fills the grid with the words and clues of a .vwl file.
 	''' </summary>
 	Friend Sub OpenWordList(ByVal strFilePath As String)
-		Dim objDocument As New System.Xml.XmlDocument
+		Dim colWords As CWordList = CWordList.ReadFile(strFilePath)
 
-		objDocument.Load(strFilePath)
 		grdWords.Rows.Clear()
-		For Each objItem As System.Xml.XmlElement In objDocument.GetElementsByTagName("Item", "Schoolhouse Technologies")
-			grdWords.Rows.Add(objItem("Word", "Schoolhouse Technologies").InnerText, objItem("Clue", "Schoolhouse Technologies").InnerText)
+		For Each objWordItem As CWordItem In colWords
+			grdWords.Rows.Add(objWordItem.Word, objWordItem.Clue)
 		Next
 		m_strFilePath = strFilePath
 		txtName.Text = System.IO.Path.GetFileNameWithoutExtension(strFilePath)

@@ -89,41 +89,23 @@ Public Class UActivityUI
     End Sub
 
     ''' <summary>
-    ''' Reads a word list file (root WordList, one Item per word with Word, Level, Classification
-    ''' and Clue) into WordList and the checked list, every word checked and Selected, then raises
-    ''' LoadActivityWordList with the file's path.
+    ''' Reads a word list file into WordList and the checked list, every word checked and
+    ''' Selected, then raises LoadActivityWordList with the file's path.
     ''' </summary>
     Private Sub LoadWordListFile(ByVal strFilePath As String)
-        Dim objWordItem As CWordItem
-        Dim objXPathDoc As System.Xml.XPath.XPathDocument
-        Dim objItems As System.Xml.XPath.XPathNodeIterator
-        Dim objChildren As System.Xml.XPath.XPathNodeIterator
         Dim intCount As Integer = 0
         Try
-            objXPathDoc = New System.Xml.XPath.XPathDocument(strFilePath)
-            objItems = objXPathDoc.CreateNavigator.SelectDescendants("Item", "Schoolhouse Technologies", False)
+            WordList = CWordList.ReadFile(strFilePath)
 
             BlockClickEvents = True
-            WordList.Clear()
             CheckedListBox.BeginUpdate()
             CheckedListBox.Items.Clear()
-            Do While objItems.MoveNext
-                objWordItem = New CWordItem
-                objChildren = objItems.Current.SelectChildren(System.Xml.XPath.XPathNodeType.Element)
-                Do While objChildren.MoveNext
-                    Select Case objChildren.Current.Name
-                        Case "Word"
-                            objWordItem.Word = objChildren.Current.Value
-                        Case "Clue"
-                            objWordItem.Clue = objChildren.Current.Value
-                    End Select
-                Loop
+            For Each objWordItem As CWordItem In WordList
                 objWordItem.WordNumber = intCount
                 objWordItem.Selected = True
-                WordList.Add(objWordItem)
                 intCount += 1
                 CheckedListBox.Items.Add(intCount.ToString & ". " & objWordItem.Word, True)
-            Loop
+            Next
             CheckedListBox.EndUpdate()
             BlockClickEvents = False
 
