@@ -568,10 +568,7 @@ Namespace DevComponents.DotNetBar
                 Return m_strText
             End Get
             Set(ByVal Value As String)
-                For Each objItem As BaseItem In Twins()
-                    objItem.m_strText = Value
-                    objItem.ApplyState()
-                Next
+                SetOnTwins(Sub(objItem) objItem.m_strText = Value)
             End Set
         End Property
 
@@ -580,10 +577,7 @@ Namespace DevComponents.DotNetBar
                 Return m_blnEnabled
             End Get
             Set(ByVal Value As Boolean)
-                For Each objItem As BaseItem In Twins()
-                    objItem.m_blnEnabled = Value
-                    objItem.ApplyState()
-                Next
+                SetOnTwins(Sub(objItem) objItem.m_blnEnabled = Value)
             End Set
         End Property
 
@@ -592,10 +586,7 @@ Namespace DevComponents.DotNetBar
                 Return m_blnVisible
             End Get
             Set(ByVal Value As Boolean)
-                For Each objItem As BaseItem In Twins()
-                    objItem.m_blnVisible = Value
-                    objItem.ApplyState()
-                Next
+                SetOnTwins(Sub(objItem) objItem.m_blnVisible = Value)
             End Set
         End Property
 
@@ -678,9 +669,10 @@ Namespace DevComponents.DotNetBar
         End Function
 
         ''' <summary>
-        ''' The items with this item's Name that the manager knows, this one included.
+        ''' Sets a value on every item with this item's Name that the manager knows, this one
+        ''' included, and shows it.
         ''' </summary>
-        Protected Function Twins() As List(Of BaseItem)
+        Protected Sub SetOnTwins(ByVal setValue As Action(Of BaseItem))
             Dim colTwins As New List(Of BaseItem)
             Dim objManager As DotNetBarManager = Manager()
             If objManager IsNot Nothing Then
@@ -689,8 +681,11 @@ Namespace DevComponents.DotNetBar
             If Not colTwins.Contains(Me) Then
                 colTwins.Add(Me)
             End If
-            Return colTwins
-        End Function
+            For Each objItem As BaseItem In colTwins
+                setValue(objItem)
+                objItem.ApplyState()
+            Next
+        End Sub
 
         Friend Function Manager() As DotNetBarManager
             If m_objManager IsNot Nothing Then
@@ -869,12 +864,7 @@ Namespace DevComponents.DotNetBar
                 Return m_blnChecked
             End Get
             Set(ByVal Value As Boolean)
-                For Each objItem As BaseItem In Twins()
-                    If TypeOf objItem Is ButtonItem Then
-                        CType(objItem, ButtonItem).m_blnChecked = Value
-                        objItem.ApplyState()
-                    End If
-                Next
+                SetOnTwins(Sub(objItem) If TypeOf objItem Is ButtonItem Then CType(objItem, ButtonItem).m_blnChecked = Value)
             End Set
         End Property
 

@@ -212,8 +212,7 @@ Namespace Crownwood.DotNetMagic.Controls
                 If m_colPages.Count > 0 Then
                     SelectPage(m_colPages(Math.Max(intIndex - 1, 0)))
                 Else
-                    m_objSelected = Nothing
-                    RaiseEvent SelectionChanged(Me, objPage, Nothing)
+                    SelectPage(Nothing)
                 End If
             End If
         End Sub
@@ -464,7 +463,7 @@ Namespace Crownwood.DotNetMagic.Controls
                 m_colPages(Value).Visible = True
                 RefreshState()
                 If m_objDialog IsNot Nothing Then
-                    m_objDialog.PageEnter(m_colPages(Value), Me)
+                    m_objDialog.OnWizardPageEnter(m_colPages(Value), Me)
                 End If
                 RefreshState()
             End Set
@@ -541,7 +540,7 @@ Namespace Crownwood.DotNetMagic.Controls
 
         Private Sub Next_Click(ByVal sender As Object, ByVal e As EventArgs)
             Dim objArgs As New CancelEventArgs
-            m_objDialog.NextClick(sender, objArgs)
+            m_objDialog.OnNextClick(sender, objArgs)
             If Not objArgs.Cancel AndAlso m_intSelected < m_colPages.Count - 1 Then
                 SelectedIndex = m_intSelected + 1
             End If
@@ -549,7 +548,7 @@ Namespace Crownwood.DotNetMagic.Controls
 
         Private Sub Back_Click(ByVal sender As Object, ByVal e As EventArgs)
             Dim objArgs As New CancelEventArgs
-            m_objDialog.BackClick(sender, objArgs)
+            m_objDialog.OnBackClick(sender, objArgs)
             If Not objArgs.Cancel AndAlso m_intSelected > 0 Then
                 SelectedIndex = m_intSelected - 1
             End If
@@ -560,7 +559,7 @@ Namespace Crownwood.DotNetMagic.Controls
         End Sub
 
         Private Sub Cancel_Click(ByVal sender As Object, ByVal e As EventArgs)
-            m_objDialog.CancelClick(sender, EventArgs.Empty)
+            m_objDialog.OnCancelClick(sender, EventArgs.Empty)
         End Sub
 
 #End Region
@@ -604,13 +603,13 @@ Namespace Crownwood.DotNetMagic.Forms
             End Get
         End Property
 
-        Protected Overridable Sub OnWizardPageEnter(ByVal wp As Crownwood.DotNetMagic.Controls.WizardPage, ByVal wc As Crownwood.DotNetMagic.Controls.WizardControl)
+        Protected Friend Overridable Sub OnWizardPageEnter(ByVal wp As Crownwood.DotNetMagic.Controls.WizardPage, ByVal wc As Crownwood.DotNetMagic.Controls.WizardControl)
         End Sub
 
-        Protected Overridable Sub OnBackClick(ByVal sender As Object, ByVal e As CancelEventArgs)
+        Protected Friend Overridable Sub OnBackClick(ByVal sender As Object, ByVal e As CancelEventArgs)
         End Sub
 
-        Protected Overridable Sub OnNextClick(ByVal sender As Object, ByVal e As CancelEventArgs)
+        Protected Friend Overridable Sub OnNextClick(ByVal sender As Object, ByVal e As CancelEventArgs)
         End Sub
 
         Protected Overridable Sub OnFinishClick(ByVal sender As Object, ByVal e As EventArgs)
@@ -619,7 +618,7 @@ Namespace Crownwood.DotNetMagic.Forms
         ''' <summary>
         ''' Closing a modal dialog gives DialogResult.Cancel.
         ''' </summary>
-        Protected Overridable Sub OnCancelClick(ByVal sender As Object, ByVal e As EventArgs)
+        Protected Friend Overridable Sub OnCancelClick(ByVal sender As Object, ByVal e As EventArgs)
             Me.Close()
         End Sub
 
@@ -629,18 +628,6 @@ Namespace Crownwood.DotNetMagic.Forms
         Protected Overrides Sub OnLoad(ByVal e As EventArgs)
             m_objWizard.ShowFirstPage()
             MyBase.OnLoad(e)
-        End Sub
-
-        Friend Sub PageEnter(ByVal wp As Crownwood.DotNetMagic.Controls.WizardPage, ByVal wc As Crownwood.DotNetMagic.Controls.WizardControl)
-            OnWizardPageEnter(wp, wc)
-        End Sub
-
-        Friend Sub BackClick(ByVal sender As Object, ByVal e As CancelEventArgs)
-            OnBackClick(sender, e)
-        End Sub
-
-        Friend Sub NextClick(ByVal sender As Object, ByVal e As CancelEventArgs)
-            OnNextClick(sender, e)
         End Sub
 
         Friend Sub FinishClick(ByVal sender As Object, ByVal e As EventArgs)
@@ -661,10 +648,6 @@ Namespace Crownwood.DotNetMagic.Forms
             If Not m_blnFinishing Then
                 MyBase.OnClosing(e)
             End If
-        End Sub
-
-        Friend Sub CancelClick(ByVal sender As Object, ByVal e As EventArgs)
-            OnCancelClick(sender, e)
         End Sub
 
     End Class

@@ -64,13 +64,11 @@ Namespace Xceed.Grid
     End Class
 
     ''' <summary>
-    ''' A cell of a row. The cells of a grid row read and write the grid's cell; template cells
-    ''' only hold a value.
+    ''' A cell of a row. The cells of a grid row read the grid's cell; template cells hold nothing.
     ''' </summary>
     Public Class Cell
 
         Private m_objGridCell As DataGridViewCell
-        Private m_objValue As Object
 
         Public Sub New()
         End Sub
@@ -85,20 +83,10 @@ Namespace Xceed.Grid
         Public Sub Initialize(ByVal fieldName As String)
         End Sub
 
-        Public Property Value As Object
+        Public ReadOnly Property Value As Object
             Get
-                If m_objGridCell IsNot Nothing Then
-                    Return m_objGridCell.Value
-                End If
-                Return m_objValue
+                Return m_objGridCell.Value
             End Get
-            Set(ByVal Value As Object)
-                If m_objGridCell IsNot Nothing Then
-                    m_objGridCell.Value = Value
-                Else
-                    m_objValue = Value
-                End If
-            End Set
         End Property
 
     End Class
@@ -245,25 +233,13 @@ Namespace Xceed.Grid
         ''' </summary>
         Public ReadOnly Property DataRows As List(Of DataRow)
             Get
-                Dim colRows As New List(Of DataRow)
-                For Each objGridRow As DataGridViewRow In Rows
-                    If Not objGridRow.IsNewRow Then
-                        colRows.Add(New DataRow(objGridRow))
-                    End If
-                Next
-                Return colRows
+                Return ToDataRows(Rows)
             End Get
         End Property
 
         Public Shadows ReadOnly Property SelectedRows As List(Of DataRow)
             Get
-                Dim colRows As New List(Of DataRow)
-                For Each objGridRow As DataGridViewRow In MyBase.SelectedRows
-                    If Not objGridRow.IsNewRow Then
-                        colRows.Add(New DataRow(objGridRow))
-                    End If
-                Next
-                Return colRows
+                Return ToDataRows(MyBase.SelectedRows)
             End Get
         End Property
 
@@ -275,6 +251,19 @@ Namespace Xceed.Grid
                 BackgroundColor = Value
             End Set
         End Property
+
+        ''' <summary>
+        ''' The given grid rows without the insertion row.
+        ''' </summary>
+        Private Shared Function ToDataRows(ByVal colGridRows As IEnumerable) As List(Of DataRow)
+            Dim colRows As New List(Of DataRow)
+            For Each objGridRow As DataGridViewRow In colGridRows
+                If Not objGridRow.IsNewRow Then
+                    colRows.Add(New DataRow(objGridRow))
+                End If
+            Next
+            Return colRows
+        End Function
 
         ''' <summary>
         ''' Enter commits the row being typed and goes back to the first cell of the insertion
