@@ -84,20 +84,7 @@ Public Class CGridProperties
     ''' in the Name, Type, Value shape that LoadActivitySettings reads.
     ''' </summary>
     Public Sub SavePropertiesEx(ByVal objXMLTextWriter As Xml.XmlTextWriter)
-        For Each objProperty As Reflection.PropertyInfo In Me.GetType.GetProperties
-            If objProperty.PropertyType Is GetType(String) Then
-                objXMLTextWriter.WriteStartElement("Property")
-                objXMLTextWriter.WriteElementString("Name", objProperty.Name)
-                objXMLTextWriter.WriteElementString("Type", objProperty.PropertyType.Name)
-                objXMLTextWriter.WriteElementString("Value", CStr(objProperty.GetValue(Me, Nothing)))
-                objXMLTextWriter.WriteEndElement()
-            End If
-        Next
-        objXMLTextWriter.WriteStartElement("Property")
-        objXMLTextWriter.WriteElementString("Name", "GridLines")
-        objXMLTextWriter.WriteElementString("Type", GridLines.GetType.Name)
-        MUtilities.SaveProperties(objXMLTextWriter, GridLines)
-        objXMLTextWriter.WriteEndElement()
+        MUtilities.SaveProperties(objXMLTextWriter, Me)
     End Sub
 
 #End Region ' Class Methods

@@ -135,8 +135,8 @@ Public Class CWordBankPropertiesA
 #Region " Class Methods "
 
     ''' <summary>
-    ''' Writes the string settings, then WBBorder as one more Property element holding its own, as
-    ''' CGridProperties.SavePropertiesEx does.
+    ''' Writes the string settings, then WBBorder as one more Property element holding its own.
+    ''' Unlike MUtilities.SaveProperties, it writes no entry for the Font and Color getters.
     ''' </summary>
     Public Sub SavePropertiesEx(ByVal objXMLTextWriter As Xml.XmlTextWriter)
         For Each objProperty As Reflection.PropertyInfo In Me.GetType.GetProperties
