@@ -480,7 +480,8 @@ Public Class CActivity
                 End Select
             Loop
         Catch ex As Exception
-            ' An unreadable file is reported by the activity's own loader.
+            ' A missing or unreadable file keeps the current settings; FWorkspace.OpenActivity reports
+            ' a file it cannot open.
         Finally
             LoadingProperties = blnLoading
         End Try
