@@ -399,7 +399,7 @@ End Class
 Public Class CHeaderPictureProperties
     Inherits CPropertiesBase
 
-    Private _pictureVisible As String = "No"
+    Private _pictureVisible As String = "Yes"
     Private _imagePath As String = String.Empty
     Private _picture As Image
     Private _pictureAlign As String = "Right"

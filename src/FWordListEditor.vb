@@ -154,7 +154,8 @@ Partial Public Class FWordListEditor
 
 		Try
 			grdWords.EndEdit()
-			If m_strFilePath = String.Empty Then
+			' A renamed list is saved under its new name, as a new list is.
+			If m_strFilePath = String.Empty OrElse txtName.Text.Trim <> System.IO.Path.GetFileNameWithoutExtension(m_strFilePath) Then
 				SaveWordListAs()
 			Else
 				SaveWordList(m_strFilePath)

@@ -47,6 +47,7 @@ Public Class PropertiesTests
             Assert.Equal(Color.Blue.ToArgb, objCapsule.Color.ToArgb)
         Next
         Assert.Equal("Fruit", objActivity.Pages(0).Header.Labels(4).Text)
+        Assert.True(objActivity.Pages(0).Header.Picture.Visible)
         Assert.Equal(strLetters, Letters(objActivity))
         Assert.True(objActivity.ActivityIsDirty)
     End Sub

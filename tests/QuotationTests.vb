@@ -10,7 +10,7 @@ Public Class QuotationTests
 
     Public Sub Dispose() Implements IDisposable.Dispose
         MUtilities.MyDocumentsFolder = m_strMyDocuments
-        Directory.Delete(m_strFolder, True)
+        CleanUp(m_strFolder)
     End Sub
 
     Private Shared Function LoadInWorksheet(ByVal strFolder As String, ByVal strFileName As String) As List(Of String)
@@ -40,6 +40,14 @@ Public Class QuotationTests
         frmEditor.grdWords.Rows.RemoveAt(0)
         frmEditor.SaveWordList(strFilePath)
         Assert.Equal(New String() {"river|"}, LoadInWorksheet(m_strFolder, "fruit.vwl").ToArray)
+
+        ' Renamed and saved: written under the new name in the Word Lists folder.
+        StartWorkspace()
+        MUtilities.MyDocumentsFolder = m_strFolder
+        frmEditor.Show()
+        frmEditor.txtName.Text = "fresh fruit"
+        frmEditor.btnSave.PerformClick()
+        Assert.True(File.Exists(Path.Combine(AppSettings.WordListsFolder, "fresh fruit.vwl")))
     End Sub
 
     <Fact>
