@@ -1,6 +1,6 @@
 ''' <summary>
-''' Keyed list of cells. A cell can sit in two collections (the table and its letter grid); the
-''' later Add overwrites its Key and Index, and key lookups use that Index.
+''' List of cells. A cell can sit in two collections (the table and its letter grid); the
+''' later Add overwrites its Key and Index.
 ''' </summary>
 Public Class CCellCollection
     Inherits CollectionBase
@@ -30,63 +30,12 @@ Public Class CCellCollection
         End Try
     End Sub
     ''' <summary>
-    ''' An out-of-range index shows a message box instead of throwing.
-    ''' </summary>
-    Public Sub Remove(ByVal index As Integer)
-        Try
-            If (index > (Count - 1) Or index < 0) Then
-                System.Windows.Forms.MessageBox.Show("Index not valid!")
-            Else
-                List.RemoveAt(index)
-            End If
-        Catch objException As Exception
-            MExceptionHandler.HandleException(m_strModuleName, objException)
-        End Try
-    End Sub
-    ''' <summary>
-    ''' Removes the first item with the key, through its stored Index.
-    ''' </summary>
-    Public Sub Remove(ByVal strKey As String)
-        Try
-            If strKey <> Nothing Then
-                Dim Cell As CCell
-                For Each Cell In Me
-                    If Cell.Key = strKey Then
-                        Remove(Cell.Index)
-                        Exit For
-                    End If
-                Next
-            End If
-        Catch objException As Exception
-            MExceptionHandler.HandleException(m_strModuleName, objException)
-        End Try
-    End Sub
-    ''' <summary>
     ''' After the handler runs for a bad index, the getter returns Nothing.
     ''' </summary>
     Default Public ReadOnly Property Item(ByVal index As Integer) As CCell
         Get
             Try
                 Return CType(List(index), CCell)
-            Catch objException As Exception
-                MExceptionHandler.HandleException(m_strModuleName, objException)
-            End Try
-        End Get
-    End Property
-    ''' <summary>
-    ''' Returns the first item with the key, or Nothing.
-    ''' </summary>
-    Default Public ReadOnly Property Item(ByVal strKey As String) As CCell
-        Get
-            Try
-                If strKey <> Nothing Then
-                    Dim Cell As CCell
-                    For Each Cell In Me
-                        If Cell.Key = strKey Then
-                            Return Cell
-                        End If
-                    Next
-                End If
             Catch objException As Exception
                 MExceptionHandler.HandleException(m_strModuleName, objException)
             End Try

@@ -134,25 +134,8 @@ Public Class CWordBankPropertiesA
 
 #Region " Class Methods "
 
-    ''' <summary>
-    ''' Writes the string settings, then WBBorder as one more Property element holding its own.
-    ''' Unlike MUtilities.SaveProperties, it writes no entry for the Font and Color getters.
-    ''' </summary>
     Public Sub SavePropertiesEx(ByVal objXMLTextWriter As Xml.XmlTextWriter)
-        For Each objProperty As Reflection.PropertyInfo In Me.GetType.GetProperties
-            If objProperty.PropertyType Is GetType(String) Then
-                objXMLTextWriter.WriteStartElement("Property")
-                objXMLTextWriter.WriteElementString("Name", objProperty.Name)
-                objXMLTextWriter.WriteElementString("Type", objProperty.PropertyType.Name)
-                objXMLTextWriter.WriteElementString("Value", CStr(objProperty.GetValue(Me, Nothing)))
-                objXMLTextWriter.WriteEndElement()
-            End If
-        Next
-        objXMLTextWriter.WriteStartElement("Property")
-        objXMLTextWriter.WriteElementString("Name", "WBBorder")
-        objXMLTextWriter.WriteElementString("Type", WBBorder.GetType.Name)
-        MUtilities.SaveProperties(objXMLTextWriter, WBBorder)
-        objXMLTextWriter.WriteEndElement()
+        MUtilities.SaveProperties(objXMLTextWriter, Me)
     End Sub
 
 #End Region ' Class Methods

@@ -139,6 +139,7 @@ Public Class FilesTests
     <Fact>
     Public Sub PreferencesScript_GivesTheFillerLetters()
         Dim w = StartWorkspace()
+        Dim strScript = AppSettings.LangScript
         Dim frm As New FOptions
         frm.Show()
         frm.txtScript.Text = "QZ"
@@ -147,6 +148,7 @@ Public Class FilesTests
         Dim a = NewWorksheet(w, "cat", "dog")
 
         Dim strLetters = String.Join("", Letters(a.MyGrid).ConvertAll(Function(s) s.Split("|"c)(0))).ToLower
+        AppSettings.LangScript = strScript
         Assert.Matches("^[catdogqz]+$", strLetters)
         Assert.Matches("[qz]", strLetters)
     End Sub

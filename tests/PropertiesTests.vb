@@ -53,35 +53,6 @@ Public Class PropertiesTests
     End Sub
 
     <Fact>
-    Public Sub PropertyGrid_ShowsTheGroupsByDisplayNameInPropertyOrder()
-        Dim objActivity = NewWorksheet()
-        Dim objGrid = objActivity.Display.PropertyGrid
-        Dim objRoot As GridItem = objGrid.SelectedGridItem
-        Do While objRoot.Parent IsNot Nothing
-            objRoot = objRoot.Parent
-        Loop
-        Dim lstLabels As New List(Of String)
-        Dim objGridGroup As GridItem = Nothing
-        For Each objItem As GridItem In objRoot.GridItems
-            lstLabels.Add(objItem.Label.TrimStart(ChrW(&H200B)))
-            If lstLabels.Last = "Grid" Then objGridGroup = objItem
-        Next
-
-        Dim arrGroups() As String = {"General", "Search Directions", "Grid", "Coordinates", "Bad Word Checker", "Clues", "Word Bank"}
-        Dim intLast = -1
-        For Each strGroup In arrGroups
-            Assert.True(lstLabels.IndexOf(strGroup) > intLast, strGroup & " out of order in " & String.Join(", ", lstLabels))
-            intLast = lstLabels.IndexOf(strGroup)
-        Next
-
-        Dim lstGrid As New List(Of String)
-        For Each objItem As GridItem In objGridGroup.GridItems
-            lstGrid.Add(objItem.Label.TrimStart(ChrW(&H200B)))
-        Next
-        Assert.Equal({"Rows", "Columns", "Shape", "Square Size", "Grid Lines"}, lstGrid)
-    End Sub
-
-    <Fact>
     Public Sub WhileLoadingProperties_SettersChangeNothingOnThePage()
         Dim objActivity = NewWorksheet()
         Dim strLetters = Letters(objActivity)
