@@ -48,6 +48,7 @@ Public Class QuotationTests
         frmEditor.txtName.Text = "fresh fruit"
         frmEditor.btnSave.PerformClick()
         Assert.True(File.Exists(Path.Combine(AppSettings.WordListsFolder, "fresh fruit.vwl")))
+        frmEditor.Close()
     End Sub
 
     <Fact>
