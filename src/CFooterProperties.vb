@@ -53,13 +53,6 @@ Public Class CFooterFirstPageProperties
 
 #End Region ' Constructors/Destructors
 
-    ''' <summary>
-    ''' Passes a nested object's refresh on as this object's, so one handler serves the footer.
-    ''' </summary>
-    Private Sub ChildRefresh(ByVal sender As Object, ByVal e As DocumentRefreshEventArgs)
-        If Not LoadingProperties Then FireDocumentRefresh()
-    End Sub
-
 End Class
 
 ''' <summary>

@@ -107,13 +107,6 @@ Public Class CHeaderFirstPageProperties
 
 #End Region ' Constructors/Destructors
 
-    ''' <summary>
-    ''' Passes a nested object's refresh on as this object's, so one handler serves the header.
-    ''' </summary>
-    Private Sub ChildRefresh(ByVal sender As Object, ByVal e As DocumentRefreshEventArgs)
-        If Not LoadingProperties Then FireDocumentRefresh()
-    End Sub
-
 End Class
 
 ''' <summary>
@@ -160,10 +153,6 @@ Public Class CHeaderSubPageProperties
     Public Sub New()
         AddHandler _fields.DocumentRefresh, AddressOf ChildRefresh
         AddHandler _line.DocumentRefresh, AddressOf ChildRefresh
-    End Sub
-
-    Private Sub ChildRefresh(ByVal sender As Object, ByVal e As DocumentRefreshEventArgs)
-        If Not LoadingProperties Then FireDocumentRefresh()
     End Sub
 
 End Class

@@ -44,6 +44,12 @@ Public Class CPropertiesBase
     Public Sub FireChangeSquareSize(ByVal sngSize As Single)
         RaiseEvent ChangeSquareSize(Me, New ChangeSquareSizeEventArgs(sngSize))
     End Sub
+    ''' <summary>
+    ''' Passes a nested object's refresh on as this object's, so one handler serves a header or footer.
+    ''' </summary>
+    Protected Sub ChildRefresh(ByVal sender As Object, ByVal e As DocumentRefreshEventArgs)
+        If Not LoadingProperties Then FireDocumentRefresh()
+    End Sub
     ' Set this to true when the property object is initially loading and populating or appending properties
     Public LoadingProperties As Boolean = False
     ''' <summary>
