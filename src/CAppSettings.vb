@@ -47,7 +47,7 @@ Public Class CAppSettings
     ' No clipart folder is installed; pictures are looked for in the maker's folder.
     Public ReadOnly Property ClipartFolder() As String
         Get
-            Return MyDocumentsFolder & "\Schoolhouse Technologies"
+            Return IO.Path.Combine(MyDocumentsFolder, "Schoolhouse Technologies")
         End Get
     End Property
 

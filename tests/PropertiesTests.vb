@@ -48,6 +48,18 @@ Public Class PropertiesTests
         Next
         Assert.Equal("Fruit", objActivity.Pages(0).Header.Labels(4).Text)
         Assert.True(objActivity.Pages(0).Header.Picture.Visible)
+
+        ' A picture picked in the folder the picture dialogs open in, named as the dialog names it.
+        Dim strPicture = MUtilities.AppSettings.ClipartFolder & "/header picture.png"
+        Using objBitmap As New Bitmap(7, 5), objStream = File.Create(strPicture)
+            objBitmap.Save(objStream, Imaging.ImageFormat.Png)
+        End Using
+        Try
+            objActivity.Headers.FirstPageHeader.HeaderPicture.ImagePath = strPicture
+        Finally
+            File.Delete(strPicture)
+        End Try
+        Assert.Equal(7, objActivity.Headers.FirstPageHeader.HeaderPicture.Picture.Width)
         Assert.Equal(strLetters, Letters(objActivity))
         Assert.True(objActivity.ActivityIsDirty)
     End Sub
