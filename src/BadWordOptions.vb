@@ -11,7 +11,7 @@ Public Class BadWordOptions
         ' the caller receives Nothing rather than the old value.
         Try
             ' Make sure provider and context are not null (Nothing)
-            If Not context Is Nothing And Not context.Instance Is Nothing And Not provider Is Nothing Then
+            If Not context Is Nothing AndAlso Not context.Instance Is Nothing AndAlso Not provider Is Nothing Then
                 ' Request an edit service from the current context
                 edSvc = CType(provider.GetService(GetType(System.Windows.Forms.Design.IWindowsFormsEditorService)), System.Windows.Forms.Design.IWindowsFormsEditorService)
                 ' Create the editor form
@@ -35,7 +35,7 @@ Public Class BadWordOptions
     Public Overloads Overrides Function GetEditStyle(ByVal context As System.ComponentModel.ITypeDescriptorContext) As System.Drawing.Design.UITypeEditorEditStyle
         Try
             ' Without a context instance the base style is used, which gives no ellipsis button.
-            If Not context Is Nothing And Not context.Instance Is Nothing Then
+            If Not context Is Nothing AndAlso Not context.Instance Is Nothing Then
                 Return _
                    System.Drawing.Design.UITypeEditorEditStyle.Modal
             Else

@@ -341,6 +341,7 @@ Public Class CActivity
             objPage.Header.Draw(objGraphics, intLeftOffSet, intTopOffSet, sngZoom, objStringFormat)
             objPage.Footer.Draw(objGraphics, intLeftOffSet, intTopOffSet, sngZoom, objStringFormat)
             Draw(objPage.PageNumber, objGraphics, intLeftOffSet, intTopOffSet, sngZoom, objStringFormat)
+            objStringFormat.Dispose()
         Catch ex As Exception
             MExceptionHandler.HandleException(m_strModuleName, ex)
         End Try
@@ -1292,6 +1293,8 @@ Public Class CClues
                                 Else
                                     objGraphics.DrawString(objLabel.Text, objFont, objSolidBrush, sngLeft, sngTop, objStringFormat)
                                 End If
+                                objFont.Dispose()
+                                objSolidBrush.Dispose()
                             Next
                         Next
                     Next

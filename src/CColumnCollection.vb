@@ -9,8 +9,8 @@ Imports System.Drawing
 Imports System.Drawing.Printing
 
 ''' <summary>
-''' Keyed list of columns. Add sets each column's Index to its position at that moment, and key
-''' lookups use that Index to reach the item.
+''' Keyed list of columns. Add sets each column's Index to its position at that moment; key
+''' lookups and removals use the column's current position, since Remove does not renumber.
 ''' </summary>
 Public Class CColumnCollection
     Inherits CollectionBase
@@ -67,7 +67,7 @@ Public Class CColumnCollection
                 Dim index As Integer
                 For Each Column In Me
                     If Column.Key = strKey Then
-                        index = Column.Index
+                        index = List.IndexOf(Column)
                         If (index > (Count - 1) Or index < 0) Then
                             System.Windows.Forms.MessageBox.Show("Index not valid!")
                         Else
@@ -103,7 +103,7 @@ Public Class CColumnCollection
                     Dim Column As CColumn
                     For Each Column In Me
                         If Column.Key = strKey Then
-                            Return CType(List(Column.Index), CColumn)
+                            Return Column
                         End If
                     Next
                 End If

@@ -7,8 +7,8 @@ Imports System.Collections.Generic
 Imports System.ComponentModel
 
 ''' <summary>
-''' Keyed list of data items. Add sets each item's Index to its position at that moment, and key
-''' lookups read the item back through that Index.
+''' Keyed list of data items. Add sets each item's Index to its position at that moment; key
+''' lookups and removals use the item's current position, since Remove does not renumber.
 ''' </summary>
 Public Class CDataCollection
     Inherits CollectionBase
@@ -65,7 +65,7 @@ Public Class CDataCollection
                 Dim index As Integer
                 For Each DataItem In Me
                     If DataItem.Key = strKey Then
-                        index = DataItem.Index
+                        index = List.IndexOf(DataItem)
                         If (index > (Count - 1) Or index < 0) Then
                             System.Windows.Forms.MessageBox.Show("Index not valid!")
                         Else
@@ -101,7 +101,7 @@ Public Class CDataCollection
                     Dim DataItem As CDataItem
                     For Each DataItem In Me
                         If DataItem.Key = strKey Then
-                            Return CType(List(DataItem.Index), CDataItem)
+                            Return DataItem
                         End If
                     Next
                 End If

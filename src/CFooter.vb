@@ -276,6 +276,7 @@ Public Class CFooter
          sngY2 = Line.Y1 * sngZoom - intTopOffSet
          Dim objPen As Pen = New Pen(Line.Color, sngLineWidth)
          objGraphics.DrawLine(objPen, sngX1, sngY1, sngX2, sngY2)
+         objPen.Dispose()
        End If
 
        Dim rect As RectangleF
@@ -295,6 +296,8 @@ Public Class CFooter
          objStringFormat.Alignment = objLabel.Format.Alignment
          Dim objSolidBrush As SolidBrush = New SolidBrush(objLabel.FontColor)
          objGraphics.DrawString(objLabel.Text, objFont, objSolidBrush, rect, objStringFormat)
+         objFont.Dispose()
+         objSolidBrush.Dispose()
        Next
      Catch ex As Exception
        HandleException(m_strModuleName, ex)

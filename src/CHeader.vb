@@ -723,6 +723,7 @@ Public Class CHeader
 
                         Dim objPen As New System.Drawing.Pen(objLine.Color, sngLineWidth)
                         objGraphics.DrawLine(objPen, X1, Y1, X2, Y2)
+                        objPen.Dispose()
                     End If
 
                 Next objLine
@@ -745,6 +746,8 @@ Public Class CHeader
                         Dim objLabelBrush As System.Drawing.SolidBrush
                         objLabelBrush = New System.Drawing.SolidBrush(objLabel.FontColor)
                         objGraphics.DrawString(objLabel.Text, NewTitleFont, objLabelBrush, objTextRectangle, objStringFormat)
+                        NewTitleFont.Dispose()
+                        objLabelBrush.Dispose()
                     End If
                 Next
 

@@ -56,10 +56,10 @@ Public Class CLabel
     End Property
     Public Property AnswerText() As String
         Get
-            Return _strText
+            Return _strAnswerText
         End Get
         Set(ByVal Value As String)
-            _strText = Value
+            _strAnswerText = Value
         End Set
     End Property
     Public Property OriginalTextCase() As String

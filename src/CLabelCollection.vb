@@ -47,7 +47,7 @@ Public Class CLabelCollection
                 Dim index As Integer
                 For Each Label In Me
                     If Label.Key = strKey Then
-                        index = Label.Index
+                        index = List.IndexOf(Label)
                         If (index > (Count - 1) Or index < 0) Then
                             System.Windows.Forms.MessageBox.Show("Index not valid!")
                         Else
@@ -77,7 +77,7 @@ Public Class CLabelCollection
                     Dim Label As CLabel
                     For Each Label In Me
                         If Label.Key = strKey Then
-                            Return CType(List(Label.Index), CLabel)
+                            Return Label
                         End If
                     Next
                 End If

@@ -7,8 +7,8 @@ Imports System.Collections.Generic
 Imports System.ComponentModel
 
 ''' <summary>
-''' Keyed list of lines. Add sets each line's Index to its position at that moment, and key
-''' lookups reach the item through that Index.
+''' Keyed list of lines. Add sets each line's Index to its position at that moment; key
+''' lookups and removals use the line's current position, since Remove does not renumber.
 ''' </summary>
 Public Class CLineCollection
     Inherits CollectionBase
@@ -65,7 +65,7 @@ Public Class CLineCollection
                 Dim index As Integer
                 For Each Line In Me
                     If Line.Key = strKey Then
-                        index = Line.Index
+                        index = List.IndexOf(Line)
                         If (index > (Count - 1) Or index < 0) Then
                             System.Windows.Forms.MessageBox.Show("Index not valid!")
                         Else
@@ -101,7 +101,7 @@ Public Class CLineCollection
                     Dim Line As CLine
                     For Each Line In Me
                         If Line.Key = strKey Then
-                            Return CType(List(Line.Index), CLine)
+                            Return Line
                         End If
                     Next
                 End If

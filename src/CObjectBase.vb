@@ -14,8 +14,8 @@ Public Class CObjectBase
     Private _tag1 As String = String.Empty
     Private _tag2 As String = String.Empty
     ''' <summary>
-    ''' Set by the collection Add methods to the item's position when added. Key lookups need it
-    ''' to match the list position.
+    ''' Set by the collection Add methods to the item's position when added. Removing an earlier
+    ''' item does not renumber it.
     ''' </summary>
     Public Property Index() As Integer
         Get

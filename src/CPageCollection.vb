@@ -46,7 +46,7 @@ Public Class CPageCollection
                 For Each Page As CPage In Me
 
                     If Page.Key = strKey Then
-                        Dim index As Integer = Page.Index
+                        Dim index As Integer = List.IndexOf(Page)
                         If index > Count - 1 Or index < 0 Then
                             MessageBox.Show("Index not valid!")
                         Else
@@ -80,7 +80,7 @@ Public Class CPageCollection
                     For Each Page As CPage In Me
 
                         If Page.Key = strKey Then
-                            Return CType(List(Page.Index), CPage)
+                            Return Page
                         End If
                     Next
                 End If

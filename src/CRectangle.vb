@@ -91,11 +91,11 @@ Public Class CRectangleCollection
         Dim intIndex As Integer
         Try
             ' Nothing and empty keys are skipped. Only the first rectangle with a matching key is
-            ' removed, through its stored Index.
+            ' removed, at its current position.
             If strKey <> vbNullString Then
                 For Each objRectangle In Me
                     If objRectangle.Key = strKey Then
-                        intIndex = objRectangle.Index
+                        intIndex = List.IndexOf(objRectangle)
                         If intIndex > Count - 1 Or intIndex < 0 Then
                             MessageBox.Show("Index not valid!")
                         Else
@@ -135,7 +135,7 @@ Public Class CRectangleCollection
                 If strKey <> vbNullString Then
                     For Each objRectangle In Me
                         If objRectangle.Key = strKey Then
-                            Return CType(List.Item(objRectangle.Index), CRectangle)
+                            Return objRectangle
                         End If
                     Next
                 End If

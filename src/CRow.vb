@@ -91,7 +91,7 @@ Public Class CRowCollection
             If strKey <> vbNullString Then
                 For Each objRow In Me
                     If objRow.Key = strKey Then
-                        intIndex = objRow.Index
+                        intIndex = List.IndexOf(objRow)
                         If intIndex > Count - 1 Or intIndex < 0 Then
                             MessageBox.Show("Index not valid!")
                         Else
@@ -131,7 +131,7 @@ Public Class CRowCollection
                 If strKey <> vbNullString Then
                     For Each objRow In Me
                         If objRow.Key = strKey Then
-                            Return CType(List.Item(objRow.Index), CRow)
+                            Return objRow
                         End If
                     Next
                 End If

@@ -92,12 +92,12 @@ Public Class CSectionCollection
         Dim objSection As CSection
         Dim intIndex As Integer
         Try
-            ' Empty or Nothing keys are ignored. The first section with the key is removed through
-            ' its stored Index.
+            ' Empty or Nothing keys are ignored. The first section with the key is removed at its
+            ' current position.
             If strKey <> vbNullString Then
                 For Each objSection In Me
                     If objSection.Key = strKey Then
-                        intIndex = objSection.Index
+                        intIndex = List.IndexOf(objSection)
                         If intIndex > Count - 1 Or intIndex < 0 Then
                             MessageBox.Show("Index not valid!")
                         Else
@@ -137,7 +137,7 @@ Public Class CSectionCollection
                 If strKey <> vbNullString Then
                     For Each objSection In Me
                         If objSection.Key = strKey Then
-                            Return CType(List.Item(objSection.Index), CSection)
+                            Return objSection
                         End If
                     Next
                 End If

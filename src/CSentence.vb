@@ -96,11 +96,11 @@ Public Class CSentenceCollection
         Dim intIndex As Integer
         Try
             ' A Nothing or empty key removes nothing. With duplicate keys the first match is
-            ' removed, through its stored Index.
+            ' removed, at its current position.
             If strKey <> vbNullString Then
                 For Each objSentence In Me
                     If objSentence.Key = strKey Then
-                        intIndex = objSentence.Index
+                        intIndex = List.IndexOf(objSentence)
                         If intIndex > Count - 1 Or intIndex < 0 Then
                             MessageBox.Show("Index not valid!")
                         Else
@@ -140,7 +140,7 @@ Public Class CSentenceCollection
                 If strKey <> vbNullString Then
                     For Each objSentence In Me
                         If objSentence.Key = strKey Then
-                            Return CType(List.Item(objSentence.Index), CSentence)
+                            Return objSentence
                         End If
                     Next
                 End If

@@ -178,8 +178,8 @@ Public Class CTextLineCollection
             If strKey <> vbNullString Then
                 For Each objTextLine In Me
                     If objTextLine.Key = strKey Then
-                        ' Removal goes through the stored Index of the matching line.
-                        intIndex = objTextLine.Index
+                        ' Removal goes through the current position of the matching line.
+                        intIndex = List.IndexOf(objTextLine)
                         If intIndex > Count - 1 Or intIndex < 0 Then
                             MessageBox.Show("Index not valid!")
                         Else
@@ -212,7 +212,7 @@ Public Class CTextLineCollection
 
     ''' <summary>
     ''' Returns Nothing when the key is empty, Nothing or not found. With duplicate keys the first
-    ''' match wins, read back through its stored Index.
+    ''' match wins.
     ''' </summary>
     Default Public ReadOnly Property Item(ByVal strKey As String) As CTextLine
         Get
@@ -221,7 +221,7 @@ Public Class CTextLineCollection
                 If strKey <> vbNullString Then
                     For Each objTextLine In Me
                         If objTextLine.Key = strKey Then
-                            Return CType(List.Item(objTextLine.Index), CTextLine)
+                            Return objTextLine
                         End If
                     Next
                 End If
@@ -280,7 +280,7 @@ Public Class CTextPageCollection
             If strKey <> vbNullString Then
                 For Each objTextPage In Me
                     If objTextPage.Key = strKey Then
-                        intIndex = objTextPage.Index
+                        intIndex = List.IndexOf(objTextPage)
                         If intIndex > Count - 1 Or intIndex < 0 Then
                             MessageBox.Show("Index not valid!")
                         Else
@@ -313,7 +313,7 @@ Public Class CTextPageCollection
                 If strKey <> vbNullString Then
                     For Each objTextPage In Me
                         If objTextPage.Key = strKey Then
-                            Return CType(List.Item(objTextPage.Index), CTextPage)
+                            Return objTextPage
                         End If
                     Next
                 End If

@@ -295,6 +295,7 @@ Public Class CWordBank
                         rect = New Rectangle(sngLeft, sngTop, sngWidth, sngHeight)
                         objPen = New Pen(Table.Borders.Color, sngRectangleWidth)
                         objGraphics.DrawRectangle(objPen, rect)
+                        objPen.Dispose()
                     End If
                     For Each objRow In Table.Rows
                         For Each objLabel In objRow.Labels
@@ -307,9 +308,12 @@ Public Class CWordBank
                             Font = New System.Drawing.Font(objLabel.Font.Name, objLabel.Font.Size * sngZoom, objLabel.Font.Style)
                             objSolidBrush = New System.Drawing.SolidBrush(objLabel.FontColor)
                             objGraphics.DrawString(objLabel.Text, Font, objSolidBrush, sngLabelLeft, sngLabelTop)
+                            Font.Dispose()
+                            objSolidBrush.Dispose()
                         Next
                     Next
                 End If
+                objStringFormat.Dispose()
             End If
         Catch ex As Exception
             MExceptionHandler.HandleException(m_strModuleName, ex)

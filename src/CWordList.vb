@@ -318,6 +318,7 @@ Public Sub Draw(ByVal intPageNumber As Integer, ByVal objGraphics As Graphics, B
                     objRectangle = New Rectangle(CType(sngLeft, Integer), CType(sngTop, Integer), CType(sngWidth, Integer), CType(sngHeight, Integer))
                     objPen = New Pen(Table.Borders.Color, sngBorderWidth)
                     objGraphics.DrawRectangle(objPen, objRectangle)
+                    objPen.Dispose()
                 End If
 
                 For Each objRow In Table.Rows
@@ -332,10 +333,13 @@ Public Sub Draw(ByVal intPageNumber As Integer, ByVal objGraphics As Graphics, B
                         objFont = New Font(objLabel.Font.Name, objLabel.Font.Size * sngZoom, objLabel.Font.Style)
                         objBrush = New SolidBrush(objLabel.FontColor)
                         objGraphics.DrawString(objLabel.Text, objFont, objBrush, sngLeft, sngTop)
+                        objFont.Dispose()
+                        objBrush.Dispose()
                     Next
                 Next
 
             End If
+            objStringFormat.Dispose()
         End If
 
     Catch exError As Exception
@@ -569,7 +573,7 @@ Public Class CWordListActivity
         Dim intRandomListing() As Integer
         Dim intTempy As Integer
         Dim objTempWordList As CWordList
-        Dim intSelectedNumbers() As Integer
+        Dim intSelectedNumbers() As Integer = {}
         Dim objRandomGenerator As CRandomGenerator
         Dim objWordItem As CWordItem
 

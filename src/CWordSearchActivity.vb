@@ -2848,10 +2848,12 @@ ExitLoopA:
                     objSolidBrush = New SolidBrush(objRectangle.BackColor)
 
                     objGraphics.FillRectangle(objSolidBrush, objStringRect)
+                    objSolidBrush.Dispose()
 
                     If objRectangle.LineWidth <> 0 Then
                         objPen = New Pen(objRectangle.Color, sngLineWidth)
                         objGraphics.DrawRectangle(objPen, sngLeft, sngTop, sngWidth, sngHeight)
+                        objPen.Dispose()
                     End If
                 End If
             Next objRectangle
@@ -2872,6 +2874,7 @@ ExitLoopA:
                         objGraphics.DrawLine(objPen, objCapsule.LineR.X1, objCapsule.LineR.Y1, objCapsule.LineR.X2, objCapsule.LineR.Y2)
                         objGraphics.DrawBezier(objPen, objCapsule.BezierStart.Point1, objCapsule.BezierStart.Point2, objCapsule.BezierStart.Point3, objCapsule.BezierStart.Point4)
                         objGraphics.DrawBezier(objPen, objCapsule.BezierEnd.Point1, objCapsule.BezierEnd.Point2, objCapsule.BezierEnd.Point3, objCapsule.BezierEnd.Point4)
+                        objPen.Dispose()
                     End If
                     If objCapsule.Style = "Lines" Then
                         ' Call a property in the CCapsule class that calculates the 
@@ -2883,6 +2886,7 @@ ExitLoopA:
                         y2 = objCapsule.LineC.Y2
                         objPen = New Pen(objCapsule.Color, sngLineWidth)
                         objGraphics.DrawLine(objPen, x1, y1, x2, y2)
+                        objPen.Dispose()
                     End If
                 Next
             End If
@@ -2903,6 +2907,7 @@ ExitLoopA:
                         y2 = sngTop
                         objPen = New Pen(objCell.Borders.Color, sngLineWidth)
                         objGraphics.DrawLine(objPen, x1, y1, x2, y2)
+                        objPen.Dispose()
                     End If
                     If objCell.Borders.Left Then
                         x1 = sngLeft
@@ -2911,6 +2916,7 @@ ExitLoopA:
                         y2 = sngTop + sngHeight
                         objPen = New Pen(objCell.Borders.Color, sngLineWidth)
                         objGraphics.DrawLine(objPen, x1, y1, x2, y2)
+                        objPen.Dispose()
                     End If
                     If objCell.Borders.Right Then
                         x1 = sngLeft + sngWidth
@@ -2919,6 +2925,7 @@ ExitLoopA:
                         y2 = sngTop + sngHeight
                         objPen = New Pen(objCell.Borders.Color, sngLineWidth)
                         objGraphics.DrawLine(objPen, x1, y1, x2, y2)
+                        objPen.Dispose()
                     End If
                     If objCell.Borders.Bottom Then
                         x1 = sngLeft
@@ -2927,6 +2934,7 @@ ExitLoopA:
                         y2 = sngTop + sngHeight
                         objPen = New Pen(objCell.Borders.Color, sngLineWidth)
                         objGraphics.DrawLine(objPen, x1, y1, x2, y2)
+                        objPen.Dispose()
                     End If
                 End If
 
@@ -2953,6 +2961,8 @@ ExitLoopA:
                             sngTop = (objCell.Labels(0).Top) * sngZoom - intTopOffSet
                             objGraphics.DrawString(objLabel.Text, objFont, objSolidBrush, sngLeft, sngTop, objStringFormat)
                         End If
+                        objFont.Dispose()
+                        objSolidBrush.Dispose()
                     End If
                 Next
             Next objCell

@@ -43,7 +43,6 @@ Public Class CChangeAllCollection
 		Try
 			List.Add(ChangeAll)
 			' Index records the position at the time of adding, Count - 1 right after the append.
-			' The key lookups below read this stored value instead of searching by position.
 			ChangeAll.Index = Me.Count() - 1
 		Catch ex As Exception
 			MExceptionHandler.HandleException(m_strModuleName, ex)
@@ -85,9 +84,9 @@ Public Class CChangeAllCollection
             Else
 	            For Each ChangeAll In Me
 	                If ChangeAll.Key = strKey Then
-	                    ' Removal uses the Index stored when the item was added, not the loop
-	                    ' position. Only the first item with a matching key is removed.
-	                    index = ChangeAll.Index
+	                    ' Removal uses the item's current position, not the Index stored when it
+	                    ' was added. Only the first item with a matching key is removed.
+	                    index = List.IndexOf(ChangeAll)
 	                    ' Remove the ChangeAll from the colleciton using the specific index.
                         If index > Count() - 1 Or index < 0 Then
                             MessageBox.Show("Index not valid!")
@@ -128,7 +127,7 @@ Public Class CChangeAllCollection
 	                For Each ChangeAll In Me
 	                    ' Check to see if the ChangeAll Key matches the supplied Key.
 	                    If ChangeAll.Key = strKey Then
-	                Return DirectCast(List.Item(ChangeAll.Index), CChangeAll)
+	                Return ChangeAll
 	            End If
 	                Next ChangeAll
                 End If

@@ -234,6 +234,8 @@ Partial Public Class FWizard
                 Options.DataFilePath = lstWordListFiles.SelectedItem & ".vwl"
             Else
                 Options.DataFilePath = SaveWordList(txtWordListName.Text.Trim)
+                ' A list that could not be saved keeps the wizard open, so the name can be changed.
+                If Options.DataFilePath Is Nothing Then Exit Sub
             End If
 
             'Always defined
@@ -504,7 +506,7 @@ Partial Public Class FWizard
 
                         strFile = strFileNames(intLoop).ToString
 
-                        If strFileName = strFile Then
+                        If String.Compare(strFileName, strFile, True) = 0 Then
 
                             intVersion = intVersion + 1
 

@@ -15,7 +15,7 @@ Public Class QuotationSelector
     Public Overloads Overrides Function EditValue(ByVal context As System.ComponentModel.ITypeDescriptorContext, ByVal provider As System.IServiceProvider, ByVal value As Object) As Object
         Try
             ' Make sure provider and context are not null (Nothing)
-            If Not context Is Nothing And Not context.Instance Is Nothing And Not provider Is Nothing Then
+            If Not context Is Nothing AndAlso Not context.Instance Is Nothing AndAlso Not provider Is Nothing Then
                 ' Request an edit service from the current context
                 edSvc = CType(provider.GetService(GetType(System.Windows.Forms.Design.IWindowsFormsEditorService)), System.Windows.Forms.Design.IWindowsFormsEditorService)
                 ' Create the selector form
@@ -44,7 +44,7 @@ Public Class QuotationSelector
     ' Indicate that the editor is shown as a modal dialog
     Public Overloads Overrides Function GetEditStyle(ByVal context As System.ComponentModel.ITypeDescriptorContext) As System.Drawing.Design.UITypeEditorEditStyle
         Try
-            If Not context Is Nothing And Not context.Instance Is Nothing Then
+            If Not context Is Nothing AndAlso Not context.Instance Is Nothing Then
                 Return _
                    System.Drawing.Design.UITypeEditorEditStyle.Modal
             Else

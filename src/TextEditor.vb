@@ -13,7 +13,7 @@ Public Class TextEditor
         ' A null value becomes an empty string through Convert.ToString before the form sees it.
         Try
             ' Make sure provider and context are not null (Nothing)
-            If Not context Is Nothing And Not context.Instance Is Nothing And Not provider Is Nothing Then
+            If Not context Is Nothing AndAlso Not context.Instance Is Nothing AndAlso Not provider Is Nothing Then
                 ' Request an edit service from the current context
                 edSvc = CType(provider.GetService(GetType(System.Windows.Forms.Design.IWindowsFormsEditorService)), System.Windows.Forms.Design.IWindowsFormsEditorService)
                 ' Create the editor form
@@ -37,7 +37,7 @@ Public Class TextEditor
     ' Indicate that the editor is shown as a modal dialog
     Public Overloads Overrides Function GetEditStyle(ByVal context As System.ComponentModel.ITypeDescriptorContext) As System.Drawing.Design.UITypeEditorEditStyle
         Try
-            If Not context Is Nothing And Not context.Instance Is Nothing Then
+            If Not context Is Nothing AndAlso Not context.Instance Is Nothing Then
                 Return _
                    System.Drawing.Design.UITypeEditorEditStyle.Modal
             Else

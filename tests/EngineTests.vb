@@ -97,6 +97,14 @@ Public Class EngineTests
         Assert.Equal(Sorted({"apple", "cherry", "grape", "mango", "peach", "plum"}), PlacedWords(objActivity))
         Assert.Equal(6, objActivity.WordSearchTable.Capsules.Count)
         Assert.Empty(m_lstMessages)
+
+        ' With every word unchecked no word is active, and no error is shown.
+        For i = 0 To Fruits.Length - 1
+            objActivity.Display.CheckedListBox.SetItemChecked(i, False)
+            Application.DoEvents()
+        Next
+        Assert.DoesNotContain(objActivity.WordList.Cast(Of CWordItem), Function(objWord) objWord.Active)
+        Assert.Empty(m_lstMessages)
     End Sub
 
     <Fact>

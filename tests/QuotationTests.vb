@@ -72,6 +72,9 @@ Public Class QuotationTests
 
         objActivity.GetNewQuotation()
         Assert.Equal(strRiddle, objActivity.Headers.FirstPageHeader.Quotation.QuotationText)
+
+        ' Without a property grid context the selector is not shown and the value stays.
+        Assert.Equal(strRiddle, New QuotationSelector().EditValue(Nothing, Nothing, strRiddle))
     End Sub
 
 End Class

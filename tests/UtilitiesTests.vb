@@ -54,6 +54,23 @@ Public Class UtilitiesTests
     End Sub
 
     <Fact>
+    Public Sub KeyedCollectionsFindAndRemoveByKeyAfterAnEarlierRemoval()
+        For Each objCollection As Object In New Object() {New CColumnCollection, New CLabelCollection, New CLineCollection, New CDataCollection, New CPageCollection, New CChangeAllCollection, New CRectangleCollection, New CRowCollection, New CSectionCollection, New CSentenceCollection, New CTextLineCollection, New CTextPageCollection}
+            Dim tItem As Type = objCollection.GetType.GetProperty("Item", {GetType(Integer)}).PropertyType
+            Dim arrKeys = {"a", "b", "c"}
+            Dim arrItems = arrKeys.Select(Function(strKey) If(tItem Is GetType(CPage), New CPage(0), Activator.CreateInstance(tItem))).ToArray
+            For i = 0 To 2
+                objCollection.Add(arrItems(i), arrKeys(i))
+            Next
+            objCollection.Remove(0)
+            Assert.Same(arrItems(2), objCollection.Item("c"))
+            objCollection.Remove("b")
+            Assert.Equal(1, objCollection.Count)
+            Assert.Same(arrItems(2), objCollection.Item(0))
+        Next
+    End Sub
+
+    <Fact>
     Public Sub LettersForNumbersGoPastZ()
         Assert.Equal("A", MUtilities.GetLetterForNumber(1, True))
         Assert.Equal("Z", MUtilities.GetLetterForNumber(26, True))

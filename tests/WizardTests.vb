@@ -64,12 +64,16 @@ Public Class WizardTests
     End Function
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        CleanUp(Directory.GetFiles(AppSettings.WordListsFolder, m_strName & "*.vwl"))
+        CleanUp(Directory.GetFiles(AppSettings.WordListsFolder, m_strName & "*.vwl").Concat({Path.Combine(AppSettings.WordListsFolder, m_strName.ToUpper & ".vwl")}).ToArray)
     End Sub
 
     <Fact>
     Public Sub NewList_IsSavedAndBecomesTheWorksheetWithTitleAndWordBank()
         Dim w = StartWorkspace()
+        ' A list whose name differs only in letter case is kept: the new list gets the next number.
+        Dim strExisting = Path.Combine(AppSettings.WordListsFolder, m_strName.ToUpper & ".vwl")
+        WriteWordList(strExisting, {"lemon"})
+        Dim strOld = File.ReadAllText(strExisting)
         Dim wiz As New FWizard
 
         Dim result = RunWizard(wiz, Sub()
@@ -92,7 +96,8 @@ Public Class WizardTests
 
         Assert.Equal(DialogResult.OK, result)
         Assert.Equal({"Delete Row(s)"}, m_lstMessages)
-        Assert.Equal(m_strName & ".vwl", wiz.Options.DataFilePath)
+        Assert.Equal(m_strName & " 1.vwl", wiz.Options.DataFilePath)
+        Assert.Equal(strOld, File.ReadAllText(strExisting))
         Assert.Equal("Word Search", wiz.Options.ActivityName)
         Assert.Equal("My Test", wiz.Options.WorksheetTitle)
         Assert.Equal(1, wiz.Options.ShowWordBank)
@@ -121,7 +126,7 @@ Public Class WizardTests
         Next
         lstBank.Sort(StringComparer.Ordinal)
         Assert.Equal(lstWords, lstBank)
-        Assert.Equal(m_strName, objActivity.Display.lstWordLists.SelectedItem)
+        Assert.Equal(m_strName & " 1", objActivity.Display.lstWordLists.SelectedItem)
     End Sub
 
     <Fact>
@@ -151,13 +156,14 @@ Public Class WizardTests
     End Sub
 
     ''' <summary>
-    ''' Next waits for each page's choice; Back returns the way the user came; Cancel asks and then
-    ''' returns Cancel with no list written.
+    ''' Next waits for each page's choice; Back returns the way the user came; Finish with a list that
+    ''' can't be saved reports it and stays; Cancel asks and then returns Cancel with no list written.
     ''' </summary>
     <Fact>
     Public Sub Navigation_NextWaitsForTheChoiceBackSkipsTheOtherPageCancelAsks()
         StartWorkspace()
         Dim wiz As New FWizard
+        AnswerMessages("OK", m_lstMessages)
 
         Dim result = RunWizard(wiz, Sub()
                                         Press(wiz, "Next")
@@ -171,13 +177,16 @@ Public Class WizardTests
                                         wiz.grdWordList.Rows.Add("PLUM", "")
                                         Press(wiz, "Next")
                                         Press(wiz, "Back")
-                                        wiz.txtWordListName.Text = m_strName
+                                        wiz.txtWordListName.Text = m_strName & "/plum"
+                                        Press(wiz, "Next")
+                                        Press(wiz, "Next")
+                                        Press(wiz, "Finish")
                                         Press(wiz, "Cancel")
                                     End Sub)
 
-        Assert.Equal({"1-", "1-", "3-", "3-", "1+", "2-", "4+", "2+", "2+"}, m_lstPages)
+        Assert.Equal({"1-", "1-", "3-", "3-", "1+", "2-", "4+", "2+", "4+", "5+", "5+", "5+"}, m_lstPages)
         Assert.Equal(DialogResult.Cancel, result)
-        Assert.Equal({"Word Search Worksheet Wizard"}, m_lstMessages)
+        Assert.Equal({"Error", "Word Search Worksheet Wizard"}, m_lstMessages)
         Assert.Null(wiz.Options.ActivityName)
         Assert.Empty(Directory.GetFiles(AppSettings.WordListsFolder, m_strName & "*.vwl"))
     End Sub
