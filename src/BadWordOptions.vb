@@ -7,8 +7,7 @@ Public Class BadWordOptions
 
     ' The bad word options editor is shown as a modal dialog, so show it with an ellipsis button.
     Public Overloads Overrides Function EditValue(ByVal context As System.ComponentModel.ITypeDescriptorContext, ByVal provider As System.IServiceProvider, ByVal value As Object) As Object
-        ' Any exception goes to HandleException and the function then ends without a Return, so
-        ' the caller receives Nothing rather than the old value.
+        ' Any exception goes to HandleException and the value is then passed back as it stands.
         Try
             ' Make sure provider and context are not null (Nothing)
             If Not context Is Nothing AndAlso Not context.Instance Is Nothing AndAlso Not provider Is Nothing Then
@@ -22,12 +21,14 @@ Public Class BadWordOptions
                 edSvc.ShowDialog(frmSel)
                 ' Return the edited options
                 value = frmSel.txtHidden.Text
+                frmSel.Dispose()
             End If
             ' When the context or provider is missing, the value comes back untouched. Otherwise
             ' it is whatever txtHidden held when the dialog closed, whichever button closed it.
             Return value
         Catch ex As Exception
             HandleException(m_strModuleName, ex)
+            Return value
         End Try
     End Function
 

@@ -1104,7 +1104,7 @@ Public Class CClues
             ' If the first clue does not fit in the space left on the start page, the whole list
             ' moves to a new page from Parent.AddNewPage. StartingPage is advanced so it names the
             ' page that actually holds the first table.
-            If sngCurrentHeightLeft < Cells(0).Height Then
+            If intCount > 0 AndAlso sngCurrentHeightLeft < Cells(0).Height Then
                 StartingPage += 1
                 objNewTable = Parent.AddNewPage
                 objTable = New CTable

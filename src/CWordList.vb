@@ -734,9 +734,13 @@ Public Class CWordListActivity
             If Zoom < 0.3 Then Zoom = 0.5
             Display.picPage.Width = CType(DocumentProperties.BoundsWidth * Zoom, Integer)
             Display.picPage.Height = CType(DocumentProperties.BoundsHeight * Zoom, Integer)
+            ' The previous bitmap and its Graphics are let go once the new bitmap is shown.
+            If Not PageGraphics Is Nothing Then PageGraphics.Dispose()
+            Dim objOldImage As Image = Display.picPage.Image
             ' 32 bits a pixel: under Mono a 24-bit bitmap drawn into after it is first shown keeps
             ' showing that first state.
             Display.picPage.Image = New Bitmap(Display.picPage.Width, Display.picPage.Height, Imaging.PixelFormat.Format32bppRgb)
+            If Not objOldImage Is Nothing Then objOldImage.Dispose()
             ' PageGraphics is kept for ReDrawPage, which paints into this bitmap, so DrawPage must
             ' run first.
             PageGraphics = Graphics.FromImage(Display.picPage.Image)

@@ -338,6 +338,9 @@ Public Class CWordSearchActivity
                     GetActivityData()
                     IncrementProgressBar(1)
 
+                    ' The overlay lines read the loaded letters, for the bad word check below.
+                    SetGridOverlay()
+
                     'If SortOrder is equal to solution word search order
                     'then sort the PlacedWordList by placement of words in
                     'word search

@@ -84,17 +84,15 @@ Partial Public Class FOptions
 
 			' Only the trimmed text must be non-empty. The untrimmed text is stored lowercased, so
 			' "  ABC " is saved as "  abc ".
-			If txtAlphabet.Text.Trim() <> String.Empty Then
-				AppSettings.Alphabet = txtAlphabet.Text.ToLower()
-				AppSettings.AlphabetName = cboAlphabet.Text
-			Else
+			If txtAlphabet.Text.Trim() = String.Empty Then
 				MessageBox.Show("Alphabet cannot be empty.", Workspace.ApplicationName, MessageBoxButtons.OK, MessageBoxIcon.Warning)
 				Exit Sub
 			End If
 
-			' An empty script exits here after the alphabet has already been stored, and the
-			' dialog stays open.
+			' An empty script exits here before the alphabet is stored, and the dialog stays open.
 			If txtScript.Text.Trim() <> String.Empty Then
+				AppSettings.Alphabet = txtAlphabet.Text.ToLower()
+				AppSettings.AlphabetName = cboAlphabet.Text
 				AppSettings.LangScript = txtScript.Text.ToLower()
 				AppSettings.LangScriptName = cboScript.Text
 			Else
@@ -147,6 +145,7 @@ Partial Public Class FOptions
 						End If
 					Next
 				Catch ex As System.Exception
+					HandleException(Me.Name, ex)
 				End Try
 				' This flag is set even if a deletion failed and stopped the loop.
 				[Global].BlockWorksheetSettingsSave = True

@@ -630,7 +630,7 @@ Friend Class FWorkspace
     ''' <summary>
     ''' Creates an activity, gives it a tab and makes it active. strActivityName must be "Word
     ''' Search". Any other name leaves objActivity as Nothing, and the next call on it throws, which
-    ''' HandleException reports after the toolbars have already been enabled.
+    ''' HandleException reports, and the toolbars are left as they were.
     ''' </summary>
     Public Sub LoadActivity(ByVal strActivityName As String, Optional ByVal strFilePath As String = "")
         Dim objActivity As CActivity
@@ -645,11 +645,6 @@ Friend Class FWorkspace
                 AllowTabProcessing = False
 
                 '************************************************************************************
-                'Enable toolbar buttons. Setting up activity will enable view and generate buttons.
-                '************************************************************************************
-                EnableToolbars()
-
-                '************************************************************************************
                 'Get new activity as indicated by the activity name.
                 '************************************************************************************
                 Select Case strActivityName
@@ -658,6 +653,11 @@ Friend Class FWorkspace
                     Case Else
                         'Do nothing.
                 End Select
+
+                '************************************************************************************
+                'Enable toolbar buttons. Setting up activity will enable view and generate buttons.
+                '************************************************************************************
+                If Not objActivity Is Nothing Then EnableToolbars()
 
                 '************************************************************************************
                 'Initiate the activity's properties with default settings if from the menu. 

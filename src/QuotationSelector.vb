@@ -32,12 +32,14 @@ Public Class QuotationSelector
                     Case Windows.Forms.DialogResult.Cancel
                         ' Do nothing
                 End Select
+                frmSel.Dispose()
             End If
             ' A missing context or provider returns the value unchanged without showing the form.
             Return value
         Catch ex As Exception
-            ' An exception here yields Nothing, not the original value.
+            ' After an exception the value is passed back as it stands.
             HandleException(m_strModuleName, ex)
+            Return value
         End Try
     End Function
 

@@ -24,13 +24,15 @@ Public Class TextEditor
                 edSvc.ShowDialog(InstertEdit)
                 ' Return the edited instructions
                 value = InstertEdit.Instructions
+                InstertEdit.Dispose()
             End If
             ' The Instructions property is read back whatever the dialog result, so the form alone
             ' decides whether closing without saving keeps the old text.
             Return value
         Catch ex As Exception
-            ' On an exception the function falls through and returns Nothing.
+            ' After an exception the value is passed back as it stands.
             HandleException(m_strModuleName, ex)
+            Return value
         End Try
     End Function
 

@@ -187,6 +187,7 @@ Public Class UStartUp
         ' Shows the dialog modally, so this call returns only after the dialog closes.
         Dim FDiagram As New FDiagram
         FDiagram.ShowDialog()
+        FDiagram.Dispose()
 
     End Sub
 
@@ -194,6 +195,7 @@ Public Class UStartUp
 
         Dim FDiagram As New FDiagram
         FDiagram.ShowDialog()
+        FDiagram.Dispose()
 
     End Sub
 
