@@ -327,7 +327,7 @@ Public Class CWordSearchActivity
             'Determine if an activity can be drawn based on the word list.
             If WorkingWordList.Count > 0 Then
 
-                If GetSearchDirection() > 0 Then
+                If CountSearchDirections() > 0 Then
                     IncrementProgressBar(1)
 
                     'Create any objects required to generate the activity
@@ -364,7 +364,7 @@ Public Class CWordSearchActivity
             IncrementProgressBar(1)
 
             Workspace.MenuUpdate()
-            Workspace.MyProgressBar.Value = 117
+            Workspace.MyProgressBar.Value = Workspace.MyProgressBar.Maximum
             Workspace.Update()
             Workspace.MyProgressBar.Value = 0
             Workspace.Update()
@@ -415,7 +415,7 @@ Public Class CWordSearchActivity
 
                 ' With no direction enabled, nothing is built and an empty page is drawn; the same
                 ' happens for an empty word list.
-                If GetSearchDirection() > 0 Then
+                If CountSearchDirections() > 0 Then
                     IncrementProgressBar(1)
 
                     'Create any objects required to generate the activity
@@ -455,7 +455,7 @@ Public Class CWordSearchActivity
             IncrementProgressBar(1)
 
             Workspace.MenuUpdate()
-            Workspace.MyProgressBar.Value = 117
+            Workspace.MyProgressBar.Value = Workspace.MyProgressBar.Maximum
             Workspace.Update()
             Workspace.MyProgressBar.Value = 0
             Workspace.Update()
@@ -515,7 +515,7 @@ Public Class CWordSearchActivity
             Workspace.MenuUpdate()
             IncrementProgressBar(1) '***6
 
-            Workspace.MyProgressBar.Value = 6
+            Workspace.MyProgressBar.Value = Workspace.MyProgressBar.Maximum
             Workspace.Update()
             Workspace.MyProgressBar.Value = 0
             Workspace.Update()
@@ -569,7 +569,7 @@ Public Class CWordSearchActivity
     ''' Counts the enabled directions; only the exact string "Yes" counts. Callers build nothing
     ''' when it returns 0.
     ''' </summary>
-    Private Function GetSearchDirection() As Integer
+    Private Function CountSearchDirections() As Integer
         Try
             Dim intCount As Integer = 0
 
@@ -745,11 +745,8 @@ Public Class CWordSearchActivity
                     ' letters (table 4×4): grid cells are 1,2,3, 5,6,7, 9,10,11. The bottom number
                     ' row (12–15) is never taken.
                     For Each objColumn In MyGrid.Columns
-                        'Create a cell
-                        objCell = New CCell
-                        ' The New CCell above is replaced at once; MyGrid takes the existing
-                        ' WordSearchTable cell itself, so both tables hold one shared set of
-                        ' letter cells.
+                        ' MyGrid takes the existing WordSearchTable cell itself, so both tables
+                        ' hold one shared set of letter cells.
                         objCell = WordSearchTable.Cells(intGridCount)
                         ' BaseIndex is the cell's index in WordSearchTable. Capsules record it for
                         ' their ends, and ActivityLayout uses it to find the cell centres.
@@ -767,8 +764,6 @@ Public Class CWordSearchActivity
                 'Add a cell to the proper intersection of the row and column
                 For Each objRow In MyGrid.Rows
                     For Each objColumn In MyGrid.Columns
-                        'Create a cell
-                        objCell = New CCell
                         objCell = WordSearchTable.Cells(intGridCount)
                         objCell.BaseIndex = intGridCount
                         MyGrid.Cells.Add(objCell, "grid")
@@ -960,7 +955,7 @@ Public Class CWordSearchActivity
             Dim i As Integer = Nothing
             Dim intPage As Integer = Nothing
             Dim intCurrentPage As Integer = Nothing
-            Dim intCellCount As Integer = Nothing
+            Dim intRowLetterNumber As Integer = Nothing
 
             ' An object representing a rectangle for a word search.
             Dim objCapsule As CCapsule
@@ -976,13 +971,12 @@ Public Class CWordSearchActivity
             Dim sngAvailableHeight As Single = Nothing
             Dim sngCurrentLeft As Single = Nothing
             Dim sngCurrentTop As Single = Nothing
-            Dim sngWidth As Single = Nothing
-            Dim sngHeight As Single = Nothing
-            Dim intRow As Integer
-            Dim intColumn As Integer
+            Dim sngColumnCount As Single = Nothing
+            Dim sngRowCount As Single = Nothing
+            Dim intColumnNumber As Integer
             Dim sngStringWidth As Single = 0
             Dim sngStringHeight As Single = 0
-            Dim intOrder As Integer = 0
+            Dim intLastRow As Integer = 0
             Dim intCount As Integer = 0
             Dim sngCoordinateFontSize As Single = 0
 
@@ -990,34 +984,34 @@ Public Class CWordSearchActivity
             objTable = Pages(0).WorkArea
 
             'Get number of rows
-            sngHeight = WordSearchTable.Rows.Count
-            sngWidth = WordSearchTable.Columns.Count
+            sngRowCount = WordSearchTable.Rows.Count
+            sngColumnCount = WordSearchTable.Columns.Count
             ' Index of the last table row, which is the coordinate number row when coordinates are
             ' shown.
-            intOrder = CInt(sngHeight - 1)
+            intLastRow = CInt(sngRowCount - 1)
 
             'get the cell size based on the grid square size
             sngSquareSize = CSng(CSng(Grid.GridSquareSize) * 2.2)
 
             'determine the square size of cells based on the width of the desired 
             'word search size
-            sngAvailableWidth = objTable.Width / sngWidth
+            sngAvailableWidth = objTable.Width / sngColumnCount
             ' Capped so the whole table fits. Example: a 500-wide area with 16 columns allows
             ' 31.25, so a 22 square is kept.
             If sngSquareSize > sngAvailableWidth Then sngSquareSize = sngAvailableWidth
 
             'determine the height of the desired word search size
-            sngAvailableHeight = objTable.Height / sngHeight
+            sngAvailableHeight = objTable.Height / sngRowCount
             If sngSquareSize > sngAvailableHeight Then sngSquareSize = sngAvailableHeight
 
             'assign the width of the search area to the grid size
-            WordSearchTable.Width = sngWidth * sngSquareSize
+            WordSearchTable.Width = sngColumnCount * sngSquareSize
             'position the grid in the center of the work area.
             WordSearchTable.Left = objTable.Left + ((objTable.Width - WordSearchTable.Width) / 2)
             ' Top-aligned in the work area; only the horizontal position is centred.
             WordSearchTable.Top = objTable.Top
             'assign the rectangle area height adjust factor
-            WordSearchTable.Height = sngHeight * sngSquareSize
+            WordSearchTable.Height = sngRowCount * sngSquareSize
 
             'set the current left equal to the beginning of the word search area
             'This will be adjusted in the next step
@@ -1025,7 +1019,6 @@ Public Class CWordSearchActivity
 
             'adjust the column width based on the available space
             For Each objColumn In WordSearchTable.Columns
-                intColumn = objColumn.Index
                 'get left edge for current column
                 objColumn.Left = sngCurrentLeft
                 'get top edge for current column
@@ -1044,7 +1037,6 @@ Public Class CWordSearchActivity
 
             'adjust the top of each row based on the available space
             For Each objRow In WordSearchTable.Rows
-                intRow = objRow.Index
                 'get the left edge of the row
                 objRow.Left = WordSearchTable.Left
                 'get the width of the row
@@ -1087,11 +1079,11 @@ Public Class CWordSearchActivity
             'assign the row and column headers and adjust the left and top, width and height parameters
             If Coordinates.CoordinatesVisible = "Yes" Then
                 ' Assign the cell text and adjust the left and top, width and height parameters.
-                intCellCount = WordSearchTable.Rows.Count - 1
+                intRowLetterNumber = WordSearchTable.Rows.Count - 1
                 ' Row labels count down from the top: row 0 gets GetLetterForNumber(rows − 1), and
                 ' the last letter row gets GetLetterForNumber(1). Column numbers in the bottom row
                 ' run 1, 2, … from column 1. The bottom-left corner gets neither.
-                intRow = 1
+                intColumnNumber = 1
 
                 For Each objCell In WordSearchTable.Cells
                     ' If the cell column is equal to zero
@@ -1100,31 +1092,25 @@ Public Class CWordSearchActivity
                         objCell.Borders.Top = False
                         objCell.Borders.Bottom = False
                         objCell.Borders.Right = False
-                        'check to see if the cell row is not equal to the number of columns. This
-                        'represents the bottom right hand corner of the table which is blank
-                        If objCell.RowNumber <> intOrder Then
-                            ' Beginning with A assign letters to the cells starting with the bottom leftmost
-                            ' cell and moveing right.
-                            objCell.Labels(0).Text = MUtilities.GetLetterForNumber(intCellCount, True)
-                            ' Move up one row.
-                            intCellCount -= 1
+                        'skip the last row: its column 0 cell is the blank bottom-left corner
+                        If objCell.RowNumber <> intLastRow Then
+                            objCell.Labels(0).Text = MUtilities.GetLetterForNumber(intRowLetterNumber, True)
+                            intRowLetterNumber -= 1
                         End If
                     End If
 
                     ' If the cell row is the last row.
-                    If objCell.RowNumber = intOrder Then
+                    If objCell.RowNumber = intLastRow Then
                         objCell.Borders.Left = False
                         objCell.Borders.Top = False
                         objCell.Borders.Bottom = False
                         objCell.Borders.Right = False
 
-                        'check to see if the cell column is not equal to the number of columns. 
-                        'This represents the bottom right hand corner of the table which is 
-                        'blank 
+                        'skip column 0: the blank bottom-left corner
                         If objCell.ColNumber <> 0 Then
-                            ' Assign a number starting from the left of the top most cell and moving right.
-                            objCell.Labels(0).Text = intRow.ToString
-                            intRow += 1
+                            ' Number the bottom row from the left, moving right.
+                            objCell.Labels(0).Text = intColumnNumber.ToString
+                            intColumnNumber += 1
                             ' Numbers are drawn at a point, not in the cell rectangle, so they are
                             ' centred by hand from the measured string size. Draw uses
                             ' Labels(0).Left/Top for labels with DrawInRectangle False.
@@ -1360,7 +1346,6 @@ Public Class CWordSearchActivity
             For Each objrow2 In MyGrid.Rows
                 objRow = New CRow
                 For Each objColumn In MyGrid.Columns
-                    objLabelCell = New CLabel
                     ' The label is taken by reference from the MyGrid cell, so every overlay line
                     ' shares its labels with MyGrid and WordSearchTable. A letter written through
                     ' any direction line appears in the grid and is seen by every other direction.
@@ -1381,9 +1366,7 @@ Public Class CWordSearchActivity
                 ' Column 2 (E→W) is thus row 6 read backwards, with the same label objects.
                 intLine = objrow2.Labels.Count - 1
                 For Each objLabelCell In objrow2.Labels
-                    objLabel = New CLabel
                     objLabel = objrow2.Labels(intLine)
-                    objLabel.BaseIndex = objrow2.Labels(intLine).BaseIndex
                     objRow.Labels.Add(objLabel)
                     intLine -= 1
                 Next
@@ -1401,7 +1384,6 @@ Public Class CWordSearchActivity
                 intCount = objColumn.Index
                 objRow = New CRow
                 For Each objrow2 In MyGrid.Rows
-                    objLabel = New CLabel
                     objLabel = MyGrid.Cells(intCount).Labels(0)
                     objLabel.BaseIndex = MyGrid.Cells(intCount).BaseIndex
                     objRow.Labels.Add(objLabel)
@@ -1414,9 +1396,7 @@ Public Class CWordSearchActivity
                 objRow = New CRow
                 intLine = objrow2.Labels.Count - 1
                 For Each objLabelCell In objrow2.Labels
-                    objLabel = New CLabel
                     objLabel = objrow2.Labels(intLine)
-                    objLabel.BaseIndex = objrow2.Labels(intLine).BaseIndex
                     objRow.Labels.Add(objLabel)
                     intLine -= 1
                 Next
@@ -1436,7 +1416,6 @@ Public Class CWordSearchActivity
                 ' Example with 15 columns: 30, 46, 62.
                 intCount = intCounter * intGridMaxCols
                 For j = 0 To intMaxColsOrRows - 1
-                    objLabel = New CLabel
                     objLabel = MyGrid.Cells(intCount).Labels(0)
                     objLabel.BaseIndex = MyGrid.Cells(intCount).BaseIndex
                     objRow.Labels.Add(objLabel)
@@ -1468,7 +1447,6 @@ Public Class CWordSearchActivity
                 'Build a row of cells based On the column width. This loop can vary as the loop
                 'iterates
                 For j = 0 To intMaxColsOrRows - 1
-                    objLabel = New CLabel
                     objLabel = MyGrid.Cells(intCount).Labels(0)
                     objLabel.BaseIndex = MyGrid.Cells(intCount).BaseIndex
                     objRow.Labels.Add(objLabel)
@@ -1487,9 +1465,7 @@ Public Class CWordSearchActivity
                 objRow = New CRow
                 intLine = objrow2.Labels.Count - 1
                 For Each objLabelCell In objrow2.Labels
-                    objLabel = New CLabel
                     objLabel = objrow2.Labels(intLine)
-                    objLabel.BaseIndex = objrow2.Labels(intLine).BaseIndex
                     objRow.Labels.Add(objLabel)
                     intLine -= 1
                 Next
@@ -1508,7 +1484,6 @@ Public Class CWordSearchActivity
                 intCount = intCounter * intGridMaxCols
 
                 For j = 0 To intMaxColsOrRows - 1
-                    objLabel = New CLabel
                     objLabel = MyGrid.Cells(intCount).Labels(0)
                     objLabel.BaseIndex = MyGrid.Cells(intCount).BaseIndex
                     objRow.Labels.Add(objLabel)
@@ -1533,7 +1508,6 @@ Public Class CWordSearchActivity
                 intCount = intCounter * intGridMaxCols + intColDir
 
                 For j = 0 To intMaxColsOrRows - 1
-                    objLabel = New CLabel
                     objLabel = MyGrid.Cells(intCount).Labels(0)
                     objLabel.BaseIndex = MyGrid.Cells(intCount).BaseIndex
                     objRow.Labels.Add(objLabel)
@@ -1550,9 +1524,7 @@ Public Class CWordSearchActivity
                 objrow2 = New CRow
                 intLine = objRow.Labels.Count - 1
                 For Each objLabelCell In objRow.Labels
-                    objLabel = New CLabel
                     objLabel = objRow.Labels(intLine)
-                    objLabel.BaseIndex = objRow.Labels(intLine).BaseIndex
                     objrow2.Labels.Add(objLabel)
                     intLine -= 1
                 Next
@@ -1648,7 +1620,7 @@ Public Class CWordSearchActivity
             Dim k As Integer
             Dim intCellArrayCount As Integer
             Dim j As Integer
-            Dim intSkip As Integer
+            Dim intCharIndex As Integer
             Dim intColumnNumber As Integer
             Dim intRowNumber As Integer
             Dim intNumberOfRows As Integer
@@ -1656,7 +1628,7 @@ Public Class CWordSearchActivity
             Dim intEndCell As Integer
             Dim intCellCount As Integer
             Dim intLetterCount As Integer
-            Dim intRowArray As Integer
+            Dim intScriptIndex As Integer
             Dim intColArray As Integer
             Dim intCounter As Integer 'attempt counter
             Dim intCounter2 As Integer
@@ -1670,18 +1642,18 @@ Public Class CWordSearchActivity
             Dim objWordSearchTable2 As CTable
             Dim objWordList As CWordList
             Dim lstColumn As ListBox
-            Dim strEnglishLetter As String
+            Dim strFillerLetter As String
             Dim strModifiedWord As String
-            Dim blnConcat As Boolean
+            Dim blnPlaced As Boolean
             Dim blnBreak As Boolean
-            Dim blnYesNo As Boolean
+            Dim blnConcatenate As Boolean
 
             'assign values to variables
             i = 0
             k = 0
             intCellArrayCount = 0
             j = 0
-            intSkip = 0
+            intCharIndex = 0
             objWordSearchTable2 = New CTable
             intColumnNumber = 0
             intRowNumber = 0
@@ -1691,7 +1663,7 @@ Public Class CWordSearchActivity
             intCellCount = 0
             strModifiedWord = ""
             intLetterCount = 0
-            blnConcat = False
+            blnPlaced = False
             blnBreak = False
 
             'Clear the clue, word, and tablecell collections
@@ -1735,7 +1707,7 @@ Public Class CWordSearchActivity
                 ' WorkingWordList.Count > 0, so the ReDim never gets −1.
                 objRandomGenerator.RandomNumbers(RandArray)
 
-                blnYesNo = MUtilities.GetBooleanFromYesNo(General.Concatenate)
+                blnConcatenate = MUtilities.GetBooleanFromYesNo(General.Concatenate)
 
                 For i = 0 To WorkingWordList.Count - 1
                     objWord = New CWordItem
@@ -1744,7 +1716,7 @@ Public Class CWordSearchActivity
                     objWord.Word = WorkingWordList(RandArray(i)).Word
                     strModifiedWord = WorkingWordList(RandArray(i)).Word
 
-                    If blnYesNo Then
+                    If blnConcatenate Then
                         'remove spaces and punctuation
                         Do While strModifiedWord.IndexOfAny(chrSpecial) >= 0
                             strModifiedWord = strModifiedWord.Remove(strModifiedWord.IndexOfAny(chrSpecial), 1)
@@ -1835,7 +1807,7 @@ Public Class CWordSearchActivity
 
                     ' Each word gets up to 17 random direction picks, each with up to 21 random
                     ' row picks, so at most 357 tries per layout.
-                    blnConcat = False
+                    blnPlaced = False
                     Randomize()
                     'efficiently loop through the cell arrays looking for a place to put the word
                     For i = 0 To 16
@@ -1847,7 +1819,7 @@ Public Class CWordSearchActivity
                         objColumn = GridOverlay.Columns(CInt(lstColumn.Items(intColumnNumber)))
 
                         For k = 0 To 20
-                            If blnConcat Then Exit For
+                            If blnPlaced Then Exit For
 
                             intNumberOfRows = objColumn.Rows.Count
                             intRowNumber = CInt(Int(intNumberOfRows * Rnd()))
@@ -1857,9 +1829,7 @@ Public Class CWordSearchActivity
 
                             ' if the rowcell count is less than the word length then try another row
                             If intLetterCount > objRow.Labels.Count Then
-                                ' Jumps to ExitLoop2, which means "try another row", not leave the
-                                ' loop.
-                                GoTo ExitLoop2
+                                GoTo TryNextRow
                             End If
 
                             ' Set the intCellCount value
@@ -1874,41 +1844,40 @@ Public Class CWordSearchActivity
                             ' of 0–6 and an end of start+3.
                             intEndCell = intStartCell + (intLetterCount - 1)
 
-                            intSkip = 0
                             ' check that none of the cells are blanked out by the grid shape
                             For intCellArrayCount = intStartCell To intEndCell
                                 If objRow.Labels(intCellArrayCount).Blank Then
                                     'shape cells exist in this location/slice so try another row
-                                    GoTo ExitLoop2
+                                    GoTo TryNextRow
                                 End If
                             Next
 
                             ' A cell can take this letter only if it is empty or already holds the
                             ' same character. This is how words cross. Any other letter sends the
                             ' search on to another row.
-                            intSkip = 0
+                            intCharIndex = 0
                             'test to see if the start and end cells can accomodate the letters
                             For intCellArrayCount = intStartCell To intEndCell
                                 'go to next table if cells contain stuff
                                 If objRow.Labels(intCellArrayCount).Text = String.Empty Then
-                                ElseIf objRow.Labels(intCellArrayCount).Text = strModifiedWord.Chars(intSkip) Then
+                                ElseIf objRow.Labels(intCellArrayCount).Text = strModifiedWord.Chars(intCharIndex) Then
                                 Else
-                                    GoTo ExitLoop2
+                                    GoTo TryNextRow
                                 End If
-                                intSkip += 1
+                                intCharIndex += 1
                             Next
 
-                            intSkip = 0
+                            intCharIndex = 0
                             ' once you get here you should be able to place the letters in cells. Create
                             ' the define a new capsule object
                             objCapsule = New CCapsule
                             For intCellArrayCount = intStartCell To intEndCell
                                 'assign letters and the coordinate value. Overlapping letters
                                 'are allowed where they match
-                                objRow.Labels(intCellArrayCount).Text = strModifiedWord.Chars(intSkip)
+                                objRow.Labels(intCellArrayCount).Text = strModifiedWord.Chars(intCharIndex)
                                 ' OriginalTextCase keeps the letter as placed, so
                                 ' GetFormattingProperties can apply the text case later.
-                                objRow.Labels(intCellArrayCount).OriginalTextCase = strModifiedWord.Chars(intSkip)
+                                objRow.Labels(intCellArrayCount).OriginalTextCase = strModifiedWord.Chars(intCharIndex)
                                 If intCellArrayCount = intStartCell Then
                                     ' Capsule ends are stored as WordSearchTable indexes
                                     ' (BaseIndex), not positions along the line. This lets them be
@@ -1918,27 +1887,27 @@ Public Class CWordSearchActivity
                                 If intCellArrayCount = intEndCell Then
                                     objCapsule.CellEnd = objRow.Labels(intCellArrayCount).BaseIndex
                                 End If
-                                intSkip += 1
+                                intCharIndex += 1
                             Next
 
                             ' Direction takes the overlay column's Index, which is one of the
                             ' eight direction numbers listed in SetGridOverlay.
                             objCapsule.Direction = objColumn.Index
                             WordSearchTable.Capsules.Add(objCapsule)
-                            blnConcat = True
-' Target of every GoTo ExitLoop2. It sits just before Next k, so a failed check moves on to the
-' next random row pick in the same direction.
-ExitLoop2:
+                            blnPlaced = True
+' Target of every GoTo TryNextRow: a failed check moves on to the next random row pick in the
+' same direction.
+TryNextRow:
                         Next
-                        'if concat is true then exit for loop
-                        If blnConcat Then
+                        'if the word was placed then exit for loop
+                        If blnPlaced Then
 
                             'flag word as placed
                             objWordList(j).Placed = True
                             'remove word from the unplaced word List
                             For k = UnplacedWordList.Count - 1 To 0 Step -1
                                 ' The Placed flag and removal from UnplacedWordList happen here,
-                                ' at the end of the direction pass in which blnConcat was set,
+                                ' at the end of the direction pass in which blnPlaced was set,
                                 ' the last pass included.
                                 If UnplacedWordList(k).WordNumber = objWordList(j).WordNumber Then
                                     UnplacedWordList.Remove(k)
@@ -1952,7 +1921,7 @@ ExitLoop2:
                 Next
             Next
 ' Reached only when no direction is enabled. Generate and GenerateFromFile already skip this
-' method when GetSearchDirection returns 0.
+' method when CountSearchDirections returns 0.
 ExitLoopA:
 
             'get langscript into a character array
@@ -1965,10 +1934,10 @@ ExitLoopA:
                     If objCell.Labels(0).Text.Trim = String.Empty Then
                         ' Int(n × Rnd) gives 0 to n−1 because Rnd is below 1, so every LangScript
                         ' character can be picked.
-                        intRowArray = CInt(Int((chrLangScript.Length) * Rnd()))
-                        strEnglishLetter = chrLangScript(intRowArray).ToString
-                        objCell.Labels(0).Text = strEnglishLetter
-                        objCell.Labels(0).OriginalTextCase = strEnglishLetter
+                        intScriptIndex = CInt(Int((chrLangScript.Length) * Rnd()))
+                        strFillerLetter = chrLangScript(intScriptIndex).ToString
+                        objCell.Labels(0).Text = strFillerLetter
+                        objCell.Labels(0).OriginalTextCase = strFillerLetter
                     End If
                 End If
             Next
@@ -2050,7 +2019,6 @@ ExitLoopA:
             Dim objXPathNodeIterLevel3 As XPath.XPathNodeIterator
             Dim objXPathNodeIterLevel4 As XPath.XPathNodeIterator
             Dim objWord As CWordItem
-            Dim strPropertyName As String
 
             ' Shared settings are loaded first, even if the file later turns out to be unreadable.
             LoadCommonActivitySettings(strFilePath)
@@ -2143,8 +2111,7 @@ ExitLoopA:
             ' An unknown name is ignored, and each Try leaves the current value if the stored one
             ' is rejected.
             For Each objDataItem In objChildDataCollection
-                strPropertyName = objDataItem.ItemA
-                Select Case strPropertyName
+                Select Case objDataItem.ItemA
                     Case "ActivityTextColor"
                         Try
                             ' Colours and fonts pass through
@@ -2498,7 +2465,7 @@ ExitLoopA:
                 'enum loops once for every cell stored
                 Do While objXPathNodeIterCurrent.MoveNext
                     'assign the current xml node being processed to a string
-                    strName = objXPathNodeIterCurrent.Current.Name.ToString
+                    strName = objXPathNodeIterCurrent.Current.Name
                     'set the current cell
                     objCell = WordSearchTable.Cells(CInt(strName.Substring(4)))
 
@@ -2509,7 +2476,7 @@ ExitLoopA:
                     ' Enumerate the collection stores each stored label
                     Do While objXPathNodeIterLevel1.MoveNext
                         'assign the current xml node being processed to a string
-                        strName = objXPathNodeIterLevel1.Current.Name.ToString
+                        strName = objXPathNodeIterLevel1.Current.Name
                         'set the current label
                         objLabel = objCell.Labels(CInt(strName.Substring(5)))
 
@@ -2609,7 +2576,6 @@ ExitLoopA:
             Dim objTable As CTable
             Dim objWordItem As CWordItem
             Dim strValue As String
-            Dim strPropertyInfoItem As String
 
             'enumerate properties within class
             'If type = CWordSearchActivity or CWordList then loop through those properties
@@ -2626,8 +2592,7 @@ ExitLoopA:
                 objXMLTextWriter.WriteStartElement("Property")
                 objXMLTextWriter.WriteElementString("Name", wordsearchProperty.Name)
                 objXMLTextWriter.WriteElementString("Type", wordsearchProperty.PropertyType.Name)
-                strPropertyInfoItem = wordsearchProperty.PropertyType.Name                          'Selects the type of class that is being processed for saving and assigns the name
-                Select Case strPropertyInfoItem                                    'it represents the name of the class e.g. CWordSearchProperties
+                Select Case wordsearchProperty.PropertyType.Name                   'the name of the property's class e.g. CWordSearchProperties
 
                     ' Font and Color properties are written with a Name and Type but no Value.
                     Case "Font", "Color"
