@@ -89,10 +89,10 @@ Public Class CFooter
 
    Public Sub New()
      Try
-       Dim lngI As Int32
+       Dim intIndex As Integer
        ' Three labels are always created: 0 is the left field, 1 the centre and 2 the right.
        ' Update and Draw index them as 0 to 2.
-       For lngI = 0 To 2
+       For intIndex = 0 To 2
          Dim objLabel As CLabel = New CLabel
          ' Far line alignment puts the text at the bottom of each label's rectangle, on the
          ' footer's bottom edge.
@@ -139,9 +139,9 @@ Public Class CFooter
        Labels(2).Text = objProperties.Fields.Field3
 
        Dim bolAtLeastOneFieldOn As Boolean = False
-       Dim lngI As Int32
-       For lngI = 0 To 2
-         If Labels(lngI).Text.Trim <> String.Empty Then bolAtLeastOneFieldOn = True
+       Dim intIndex As Integer
+       For intIndex = 0 To 2
+         If Labels(intIndex).Text.Trim <> String.Empty Then bolAtLeastOneFieldOn = True
        Next
 
        Dim sngTempHeight As Single
@@ -162,7 +162,7 @@ Public Class CFooter
          objLabel.Top = Bottom - objLabel.Height
 			Next
 
-			Line.Visible = GetBooleanFromYesNo(objProperties.Line.LineVisible.ToString)
+			Line.Visible = GetBooleanFromYesNo(objProperties.Line.LineVisible)
        Line.Width = CSng(objProperties.Line.LineWidth)
        Line.Color = objProperties.Line.MyLineColor
 
@@ -209,9 +209,9 @@ Public Class CFooter
        Labels(2).Text = objProperties.Fields.Field3
 
        Dim bolAtLeastOneFieldOn As Boolean = False
-       Dim lngI As Int32
-       For lngI = 0 To 2
-         If Labels(lngI).Text.Trim <> String.Empty Then bolAtLeastOneFieldOn = True
+       Dim intIndex As Integer
+       For intIndex = 0 To 2
+         If Labels(intIndex).Text.Trim <> String.Empty Then bolAtLeastOneFieldOn = True
        Next
 
        Dim sngTempHeight As Single
@@ -228,7 +228,7 @@ Public Class CFooter
          objLabel.Top = Bottom - objLabel.Height
        Next
 
-       Line.Visible = GetBooleanFromYesNo(objProperties.Line.LineVisible.ToString)
+       Line.Visible = GetBooleanFromYesNo(objProperties.Line.LineVisible)
        Line.Width = CSng(objProperties.Line.LineWidth)
        Line.Color = objProperties.Line.MyLineColor
 

@@ -207,18 +207,11 @@ Public Class CHeader
             arrFields(3) = objProperties.Fields.Field4
             If objProperties.Fields.AutoDateField <> "None" Then
 
-                Dim idtToday As Date
-                idtToday = Date.Today
                 Dim strTemp As String
                 ' "D" is the long date pattern of the current culture.
-                strTemp = idtToday.ToString("D", System.Globalization.DateTimeFormatInfo.CurrentInfo)
+                strTemp = Date.Today.ToString("D", System.Globalization.DateTimeFormatInfo.CurrentInfo)
 
-                Dim strAutoDateField As String = objProperties.Fields.AutoDateField
-                Dim p As Integer
-
-                p = CInt(GetFieldNumber(objProperties.Fields.AutoDateField))
-
-                Select Case p
+                Select Case GetFieldNumber(objProperties.Fields.AutoDateField)
                     Case 0
                         objProperties.Fields.Field1 = "Auto Date"
                         arrFields(0) = strTemp
@@ -330,36 +323,35 @@ Public Class CHeader
                     Me.AnswerKeyImage.Left = Me.Left + Me.Width - AnswerKeyImage.Width
                 End If
             End If
-            ' sngWidth1 holds the left edge of the text block and sngLeft1 its width. The width
-            ' leaves a 10 unit gap beside the picture or answer mark. Example: header width 600
-            ' with a 260 wide picture gives a text width of 330.
+            ' The text block's width leaves a 10 unit gap beside the picture or answer mark. Example:
+            ' header width 600 with a 260 wide picture gives a text width of 330.
             Dim sngTotals(7) As Single
-            Dim sngWidth1 As Single
-            Dim sngLeft1 As Single
+            Dim sngTextLeft As Single
+            Dim sngTextWidth As Single
             If Picture.Visible Then
 
-                sngLeft1 = Me.Width - Picture.Width - 10
+                sngTextWidth = Me.Width - Picture.Width - 10
 
                 If Picture.Align = 0 Then ' left
 
-                    sngWidth1 = Me.Left + Picture.Width + 10
+                    sngTextLeft = Me.Left + Picture.Width + 10
                 Else
-                    sngWidth1 = Me.Left
+                    sngTextLeft = Me.Left
                 End If
 
             Else
-                sngWidth1 = Me.Left
+                sngTextLeft = Me.Left
 
                 ' Room for the answer mark is kept only if ShowAnswers is already true when the
                 ' layout is computed, so UpdatePrimary must run again after that setting changes.
                 If AnswerKeyImage.Visible Then
                     If [Global].ShowAnswers Then
-                        sngLeft1 = Me.Width - AnswerKeyImage.Width - 10
+                        sngTextWidth = Me.Width - AnswerKeyImage.Width - 10
                     Else
-                        sngLeft1 = Me.Width
+                        sngTextWidth = Me.Width
                     End If
                 Else
-                    sngLeft1 = Me.Width
+                    sngTextWidth = Me.Width
 
 
                 End If
@@ -382,8 +374,8 @@ Public Class CHeader
                         obj.FontColor = objProperties.Fields.MyFieldsColor
 
 
-                        obj.Left = sngWidth1
-                        obj.Width = sngLeft1 / 2
+                        obj.Left = sngTextLeft
+                        obj.Width = sngTextWidth / 2
                         obj.DrawInRectangle = True
                         obj.Top = Me.Top
                         obj.Height = GetLabelHeight(obj)
@@ -393,8 +385,8 @@ Public Class CHeader
 
                         obj.Font = objProperties.Fields.MyFieldsFont
                         obj.FontColor = objProperties.Fields.MyFieldsColor
-                        obj.Left = sngWidth1 + sngLeft1 / 2
-                        obj.Width = sngLeft1 / 2
+                        obj.Left = sngTextLeft + sngTextWidth / 2
+                        obj.Width = sngTextWidth / 2
                         obj.DrawInRectangle = True
                         obj.Top = Me.Top
 
@@ -408,8 +400,8 @@ Public Class CHeader
 
                         obj.Font = objProperties.Fields.MyFieldsFont
                         obj.FontColor = objProperties.Fields.MyFieldsColor
-                        obj.Left = sngWidth1
-                        obj.Width = sngLeft1 / 2
+                        obj.Left = sngTextLeft
+                        obj.Width = sngTextWidth / 2
                         obj.DrawInRectangle = True
                         obj.Top = Me.Labels(0).Top + sngTotals(1)
 
@@ -422,8 +414,8 @@ Public Class CHeader
 
                         obj.Font = objProperties.Fields.MyFieldsFont
                         obj.FontColor = objProperties.Fields.MyFieldsColor
-                        obj.Left = sngWidth1 + sngLeft1 / 2
-                        obj.Width = sngLeft1 / 2
+                        obj.Left = sngTextLeft + sngTextWidth / 2
+                        obj.Width = sngTextWidth / 2
                         obj.DrawInRectangle = True
                         obj.Top = Me.Labels(2).Top
 
@@ -435,8 +427,8 @@ Public Class CHeader
 
                         obj.Font = objProperties.Title.MyTitleFont
                         obj.FontColor = objProperties.Title.MyTitleColor
-                        obj.Left = sngWidth1
-                        obj.Width = sngLeft1
+                        obj.Left = sngTextLeft
+                        obj.Width = sngTextWidth
                         obj.DrawInRectangle = True
                         obj.Top = Me.Labels(2).Top + sngTotals(2)
 
@@ -456,8 +448,8 @@ Public Class CHeader
 
                         obj.Font = objProperties.Quotation.MyQuotationFont
                         obj.FontColor = objProperties.Quotation.MyQuotationColor
-                        obj.Left = sngWidth1
-                        obj.Width = sngLeft1
+                        obj.Left = sngTextLeft
+                        obj.Width = sngTextWidth
                         obj.DrawInRectangle = True
                         obj.Top = Me.Labels(4).Top + sngTotals(3)
                         obj.Height = GetLabelHeight(obj)
@@ -471,8 +463,8 @@ Public Class CHeader
 
                         obj.Font = objProperties.Instructions.MyInstructionsFont
                         obj.FontColor = objProperties.Instructions.MyInstructionsColor
-                        obj.Left = sngWidth1
-                        obj.Width = sngLeft1
+                        obj.Left = sngTextLeft
+                        obj.Width = sngTextWidth
                         obj.DrawInRectangle = True
                         obj.Top = Me.Labels(5).Top + sngTotals(4)
                         obj.Height = GetLabelHeight(obj)
@@ -484,7 +476,7 @@ Public Class CHeader
             ' Every line first takes visibility, width and colour from the properties. The checks
             ' below then hide lines under empty rows, so they must come after this loop.
             For intIndex = 0 To Me.Lines.Count - 1
-                If GetBooleanFromYesNo(objProperties.Lines.LineVisible.ToString) Then
+                If GetBooleanFromYesNo(objProperties.Lines.LineVisible) Then
                     Me.Lines.Item(intIndex).Visible = True
                 Else
                     Me.Lines.Item(intIndex).Visible = False
@@ -495,9 +487,9 @@ Public Class CHeader
 
             If Me.Labels(0).Text <> String.Empty Or Me.Labels(1).Text <> String.Empty Then
 
-                Me.Lines.Item(0).X1 = sngWidth1
+                Me.Lines.Item(0).X1 = sngTextLeft
 
-                Me.Lines.Item(0).X2 = sngWidth1 + (sngLeft1)
+                Me.Lines.Item(0).X2 = sngTextLeft + (sngTextWidth)
 
                 If Me.Labels(0).Height >= Me.Labels(1).Height Then
                     ' The line is centred half its width plus 1 below the taller label, so a thick
@@ -515,8 +507,8 @@ Public Class CHeader
             End If
 
             If (Me.Labels(2).Text <> String.Empty) Or (Me.Labels(3).Text <> String.Empty) Then
-                Me.Lines.Item(1).X1 = sngWidth1
-                Me.Lines.Item(1).X2 = sngWidth1 + (sngLeft1)
+                Me.Lines.Item(1).X1 = sngTextLeft
+                Me.Lines.Item(1).X2 = sngTextLeft + (sngTextWidth)
                 If Me.Labels(2).Height >= Me.Labels(3).Height Then
                     Me.Lines.Item(1).Y1 = Me.Labels(2).Top + Me.Labels(2).Height + Me.Lines.Item(1).Width / 2 + 1
                     Me.Lines.Item(1).Y2 = Me.Labels(2).Top + Me.Labels(2).Height + Me.Lines.Item(1).Width / 2 + 1
@@ -529,8 +521,8 @@ Public Class CHeader
             End If
 
             If (Me.Labels(4).Text <> String.Empty) Then
-                Me.Lines.Item(2).X1 = sngWidth1
-                Me.Lines.Item(2).X2 = sngWidth1 + (sngLeft1)
+                Me.Lines.Item(2).X1 = sngTextLeft
+                Me.Lines.Item(2).X2 = sngTextLeft + (sngTextWidth)
 
                 Me.Lines.Item(2).Y1 = Me.Labels(4).Top + Me.Labels(4).Height + Me.Lines.Item(2).Width / 2 + 1
                 Me.Lines.Item(2).Y2 = Me.Labels(4).Top + Me.Labels(4).Height + Me.Lines.Item(2).Width / 2 + 1
@@ -613,10 +605,8 @@ Public Class CHeader
             arrFields(1) = objProperties.Fields.Field2
             arrFields(2) = objProperties.Fields.Field3
 
-            Dim strTempPageNumber As String = String.Empty
-
             If objProperties.Fields.PageNumbering <> "None" Then
-                Select Case CInt(GetFieldNumber(objProperties.Fields.PageNumbering))
+                Select Case GetFieldNumber(objProperties.Fields.PageNumbering)
                     Case 0
                         objProperties.Fields.Field1 = "Auto Page Numbering"
                         ' Example: PageNumber 3 shows as "- 3 -".
@@ -671,7 +661,7 @@ Public Class CHeader
 
 
             Next
-            Me.Lines.Item(0).Visible = GetBooleanFromYesNo(objProperties.Line.LineVisible.ToString)
+            Me.Lines.Item(0).Visible = GetBooleanFromYesNo(objProperties.Line.LineVisible)
             Me.Lines.Item(1).Visible = False
             Me.Lines.Item(2).Visible = False
             Me.Lines.Item(0).Width = CSng(objProperties.Line.LineWidth)
@@ -695,8 +685,6 @@ Public Class CHeader
     ''' </summary>
     Public Sub Draw(ByVal objGraphics As Graphics, ByVal intLeftOffSet As Integer, ByVal intTopOffSet As Integer, ByVal sngZoom As Single, ByVal objStringFormat As StringFormat)
         Try
-            Dim sngX As Single = 0
-            Dim sngY As Single = 0
             Dim sngWidth As Single = 0
             Dim sngHeight As Single = 0
             Dim sngTempLeft As Single = 0
@@ -735,18 +723,15 @@ Public Class CHeader
                         sngTempTop = (objLabel.Top) * sngZoom - intTopOffSet
                         sngWidth = (objLabel.Width) * sngZoom
                         sngHeight = (objLabel.Height) * sngZoom
-                        Dim objTitleTextRectangle As New System.Drawing.RectangleF(sngTempLeft, sngTempTop, sngWidth, sngHeight)
+                        Dim objTextRectangle As New System.Drawing.RectangleF(sngTempLeft, sngTempTop, sngWidth, sngHeight)
 
-                        Dim objTextRectangle As RectangleF = objTitleTextRectangle
-
-
-                        Dim NewTitleFont As New Font(objLabel.Font.Name, objLabel.Font.Size * sngZoom, objLabel.Font.Style)
+                        Dim objFont As New Font(objLabel.Font.Name, objLabel.Font.Size * sngZoom, objLabel.Font.Style)
                         objStringFormat.LineAlignment = objLabel.Format.LineAlignment
                         objStringFormat.Alignment = objLabel.Format.Alignment
                         Dim objLabelBrush As System.Drawing.SolidBrush
                         objLabelBrush = New System.Drawing.SolidBrush(objLabel.FontColor)
-                        objGraphics.DrawString(objLabel.Text, NewTitleFont, objLabelBrush, objTextRectangle, objStringFormat)
-                        NewTitleFont.Dispose()
+                        objGraphics.DrawString(objLabel.Text, objFont, objLabelBrush, objTextRectangle, objStringFormat)
+                        objFont.Dispose()
                         objLabelBrush.Dispose()
                     End If
                 Next
@@ -757,13 +742,10 @@ Public Class CHeader
                     ' The source rectangle is the whole image in pixels, so the image is stretched
                     ' into the fitted box.
                     Dim rectSource As New RectangleF(0, 0, Me.Picture.Image.Width, Me.Picture.Image.Height)
-                    Dim sngPictureTempLeft As Single = Me.Picture.Left
-                    Dim sngPictureTempTop As Single = Me.Top
+                    Dim sngPictureTempLeft As Single = (Me.Picture.Left) * sngZoom - intLeftOffSet
+                    Dim sngPictureTempTop As Single = (Me.Picture.Top) * sngZoom - intTopOffSet
                     Dim sngPictureWidth As Single = (Me.Picture.Width) * sngZoom
                     Dim sngPictureHeight As Single = (Me.Picture.Height) * sngZoom
-
-                    sngPictureTempLeft = (Me.Picture.Left) * sngZoom - intLeftOffSet
-                    sngPictureTempTop = (Me.Picture.Top) * sngZoom - intTopOffSet
 
 
                     rectDestination = New System.Drawing.RectangleF(sngPictureTempLeft, sngPictureTempTop, sngPictureWidth, sngPictureHeight)

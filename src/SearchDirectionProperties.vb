@@ -8,7 +8,7 @@ Imports PropGridX
 ''' <summary>
 ''' Defines the behavior of the need word directions settings.
 ''' </summary>
-<System.ComponentModel.TypeConverterAttribute(GetType(OptionsConverter)), DescriptionAttribute("Expand to view the search direction options.")> Partial Public Class [CSearchDirectionProperties]
+<System.ComponentModel.TypeConverterAttribute(GetType(OptionsConverter)), DescriptionAttribute("Expand to view the search direction options.")> Partial Public Class CSearchDirectionProperties
   Inherits CPropertiesBase
 
 #Region " Class Constants and Variables "
@@ -255,9 +255,6 @@ Public Class ArrowNtoS
 
   Public Overloads Overrides Sub PaintValue(ByVal e As PaintValueEventArgs)
     Dim b As Bitmap
-    Dim gr As Graphics
-
-    gr = e.Graphics
 
     ' Must match an embedded bitmap resource in this class's namespace. Renaming the file or
     ' moving the class to another namespace breaks the lookup.
@@ -266,7 +263,7 @@ Public Class ArrowNtoS
     ' Bitmap(Type, String) reads a manifest resource scoped by the type's namespace, so the .bmp
     ' must be embedded in this assembly.
     b = New Bitmap(GetType(ArrowNtoS), iconName)
-    gr.DrawImage(b, e.Bounds)
+    e.Graphics.DrawImage(b, e.Bounds)
     ' The bitmap is loaded again on every paint and disposed right after drawing, so repaints do
     ' not pile up GDI handles.
     b.Dispose()
@@ -300,15 +297,12 @@ Public Class ArrowNEtoSW
   Public Overloads Overrides Sub PaintValue(ByVal e As PaintValueEventArgs)
     Try
       Dim b As Bitmap
-      Dim gr As Graphics
-
-      gr = e.Graphics
 
       ' Must match the embedded resource name, as explained in ArrowNtoS.
       Dim iconName As String = "ArrowNEtoSW.bmp"
 
       b = New Bitmap(GetType(ArrowNEtoSW), iconName)
-      gr.DrawImage(b, e.Bounds)
+      e.Graphics.DrawImage(b, e.Bounds)
       b.Dispose()
 
     Catch ex As Exception
@@ -344,14 +338,11 @@ Public Class ArrowEtoW
   Public Overloads Overrides Sub PaintValue(ByVal e As PaintValueEventArgs)
     Try
       Dim b As Bitmap
-      Dim gr As Graphics
-
-      gr = e.Graphics
 
       Dim iconName As String = "ArrowEtoW.bmp"
 
       b = New Bitmap(GetType(ArrowEtoW), iconName)
-      gr.DrawImage(b, e.Bounds)
+      e.Graphics.DrawImage(b, e.Bounds)
       b.Dispose()
 
     Catch ex As Exception
@@ -385,14 +376,11 @@ Public Class ArrowSEtoNW
   Public Overloads Overrides Sub PaintValue(ByVal e As PaintValueEventArgs)
     Try
       Dim b As Bitmap
-      Dim gr As Graphics
-
-      gr = e.Graphics
 
       Dim iconName As String = "ArrowSEtoNW.bmp"
 
       b = New Bitmap(GetType(ArrowSEtoNW), iconName)
-      gr.DrawImage(b, e.Bounds)
+      e.Graphics.DrawImage(b, e.Bounds)
       b.Dispose()
 
     Catch ex As Exception
@@ -426,14 +414,11 @@ Public Class ArrowStoN
   Public Overloads Overrides Sub PaintValue(ByVal e As PaintValueEventArgs)
     Try
       Dim b As Bitmap
-      Dim gr As Graphics
-
-      gr = e.Graphics
 
       Dim iconName As String = "ArrowStoN.bmp"
 
       b = New Bitmap(GetType(ArrowStoN), iconName)
-      gr.DrawImage(b, e.Bounds)
+      e.Graphics.DrawImage(b, e.Bounds)
       b.Dispose()
 
     Catch ex As Exception
@@ -467,14 +452,11 @@ Public Class ArrowSWtoNE
   Public Overloads Overrides Sub PaintValue(ByVal e As PaintValueEventArgs)
     Try
       Dim b As Bitmap
-      Dim gr As Graphics
-
-      gr = e.Graphics
 
       Dim iconName As String = "ArrowSWtoNE.bmp"
 
       b = New Bitmap(GetType(ArrowSWtoNE), iconName)
-      gr.DrawImage(b, e.Bounds)
+      e.Graphics.DrawImage(b, e.Bounds)
       b.Dispose()
 
     Catch ex As Exception
@@ -508,14 +490,11 @@ Public Class ArrowWtoE
   Public Overloads Overrides Sub PaintValue(ByVal e As PaintValueEventArgs)
     Try
       Dim b As Bitmap
-      Dim gr As Graphics
-
-      gr = e.Graphics
 
       Dim iconName As String = "ArrowWtoE.bmp"
 
       b = New Bitmap(GetType(ArrowWtoE), iconName)
-      gr.DrawImage(b, e.Bounds)
+      e.Graphics.DrawImage(b, e.Bounds)
       b.Dispose()
 
     Catch ex As Exception
@@ -549,14 +528,11 @@ Public Class ArrowNWtoSE
   Public Overloads Overrides Sub PaintValue(ByVal e As PaintValueEventArgs)
     Try
       Dim b As Bitmap
-      Dim gr As Graphics
-
-      gr = e.Graphics
 
       Dim iconName As String = "ArrowNWtoSE.bmp"
 
       b = New Bitmap(GetType(ArrowNWtoSE), iconName)
-      gr.DrawImage(b, e.Bounds)
+      e.Graphics.DrawImage(b, e.Bounds)
       b.Dispose()
 
     Catch ex As Exception
