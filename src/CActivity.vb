@@ -1043,7 +1043,7 @@ Public Class CClues
 
     Private Sub ProcessClues()
 
-        Dim intCurrent, intRows, intCurrentColumn, intCurrentTable, intCount, intClueCount, intColumnClueCount, intColumnClueTotal, intCurrentRow, intColumnCount As Integer
+        Dim intCurrent, intRows, intCurrentTable, intCount, intClueCount, intColumnClueCount, intColumnIndex, intColumnCount As Integer
         Dim blnTwoColumn As Boolean
         Dim objCell As CCell
         Dim objColumn As CColumn
@@ -1060,12 +1060,10 @@ Public Class CClues
             sngCurrentLeft = 0
             intColumnCount = 0
             blnTwoColumn = False
-            intCurrentRow = 0
-            intCurrentColumn = 0
+            intColumnIndex = 0
             intCurrentTable = 0
             intClueCount = 0
             intColumnClueCount = 0
-            intColumnClueTotal = 0
 
             Tables.Clear()
 
@@ -1129,18 +1127,17 @@ Public Class CClues
 
             sngCurrentHeightLeft = objTable.Height
             intRows = MUtilities.EvenDistribution(intCount, 2)
-            intCurrentColumn = StartingPage
-            intCurrentRow = 0
+            intColumnIndex = 0
             intColumnClueCount = 0
 
-            ' intCurrentRow holds the column index, 0 for left and 1 for right. Clues fill the
+            ' intColumnIndex is 0 for the left column and 1 for the right. Clues fill the
             ' left column until intRows of them are placed or the height runs out, then fill the
             ' right column from the table top. When the right column is also full, a new page
             ' starts.
             For Each objCell In Cells
                 If sngCurrentHeightLeft < objCell.Height Then
-                    If intCurrentRow = 0 Then
-                        intCurrentRow = 1
+                    If intColumnIndex = 0 Then
+                        intColumnIndex = 1
                         sngCurrentTop = objTable.Top
                         sngCurrentHeightLeft = objTable.Height
                     Else
@@ -1161,12 +1158,11 @@ Public Class CClues
                         sngCurrentTop = objTable.Top
                         sngCurrentHeightLeft = objTable.Height
                         Tables.Add(objTable)
-                        intCurrentRow = 0
+                        intColumnIndex = 0
                         ' On a new page the remaining clues are split again between its two
                         ' columns. For example, with 40 clues and 30 already placed, intRows is
                         ' recalculated from the 10 that are left.
-                        intColumnClueTotal = intCount - intClueCount
-                        intRows = MUtilities.EvenDistribution(intColumnClueTotal, 2)
+                        intRows = MUtilities.EvenDistribution(intCount - intClueCount, 2)
                         intColumnClueCount = 0
                     End If
                 End If
@@ -1177,9 +1173,9 @@ Public Class CClues
                 For Each objLabel In objCell.Labels
                     objLabel.Top = sngCurrentTop
                 Next
-                objTable.Columns(intCurrentRow).Cells.Add(objCell)
+                objTable.Columns(intColumnIndex).Cells.Add(objCell)
                 sngCurrentTop = objCell.Top + objCell.Height
-                objTable.Columns(intCurrentRow).Height += objCell.Height
+                objTable.Columns(intColumnIndex).Height += objCell.Height
                 sngCurrentHeightLeft -= objCell.Height
                 intClueCount += 1
                 intColumnClueCount += 1
@@ -1187,8 +1183,8 @@ Public Class CClues
                     ' This guard keeps a count reached while already in the right column from
                     ' sending later clues back to the top. That can happen when the left column
                     ' filled by height before reaching intRows.
-                    If intCurrentRow = 0 Then
-                        intCurrentRow = 1
+                    If intColumnIndex = 0 Then
+                        intColumnIndex = 1
                         sngCurrentTop = objTable.Top
                         sngCurrentHeightLeft = objTable.Height
                     End If
@@ -1277,9 +1273,7 @@ Public Class CClues
                                 sngTop = (objLabel.Top * sngZoom) - intTopOffSet
                                 sngWidth = (objLabel.Width * sngZoom)
                                 sngHeight = objLabel.Height * sngZoom
-                                Dim r As New RectangleF(sngLeft, sngTop, sngWidth, sngHeight)
-
-                                rectBoundingBox = r
+                                rectBoundingBox = New RectangleF(sngLeft, sngTop, sngWidth, sngHeight)
 
                                 objFont = New Font(objLabel.Font.Name, (objLabel.Font.Size * sngZoom), objLabel.Font.Style)
                                 ' The caller's StringFormat is modified for each label, and it

@@ -32,32 +32,32 @@ Public Class CPage
         Get
             Return _footer
         End Get
-        Set(ByVal _footer As CFooter)
-            Me._footer = _footer
+        Set(ByVal Value As CFooter)
+            Me._footer = Value
         End Set
     End Property
     Public Property Header() As CHeader
         Get
             Return _header
         End Get
-        Set(ByVal _header As CHeader)
-            Me._header = _header
+        Set(ByVal Value As CHeader)
+            Me._header = Value
         End Set
     End Property
     Public Property WorkArea() As CTable
         Get
             Return _workarea
         End Get
-        Set(ByVal _WorkArea As CTable)
-            Me._workarea = _workarea
+        Set(ByVal Value As CTable)
+            Me._workarea = Value
         End Set
     End Property
     Public Property PageNumber() As Integer
         Get
             Return _intPageNumber
         End Get
-        Set(ByVal _intPageNumber As Integer)
-            Me._intPageNumber = _intPageNumber
+        Set(ByVal Value As Integer)
+            Me._intPageNumber = Value
         End Set
     End Property
 End Class

@@ -51,8 +51,8 @@ Public Class CWordBank
         Dim intRowsPerColumn As Integer
         Dim intColumnCount As Integer = 0
         Dim intWordCount As Integer = 0
-        Dim arrayListIntegers As ListBox
-        Dim arrayListStrings As ListBox
+        Dim lstWordNumbers As ListBox
+        Dim lstWords As ListBox
         Dim objCell As CCell
         Dim objColumn As CColumn
         Dim objLabel As CLabel
@@ -83,18 +83,18 @@ Public Class CWordBank
             End If
 
             'Use list box to order words numerically
-            arrayListIntegers = New ListBox
+            lstWordNumbers = New ListBox
             ' The ListBox only holds the word numbers passed to GetNumericOrder and is not placed
             ' on any form here.
             For Each objWordItem In objWordList
-                arrayListIntegers.Items.Add(objWordItem.WordNumber)
+                lstWordNumbers.Items.Add(objWordItem.WordNumber)
             Next
 
             'Get numeric word order
-            intResultArray = MUtilities.GetNumericOrder(arrayListIntegers)
+            intResultArray = MUtilities.GetNumericOrder(lstWordNumbers)
 
             'Use list box to order words alphabetically
-            arrayListStrings = New ListBox
+            lstWords = New ListBox
             strCase = textcase.ToLower
             strWord = String.Empty
             For i = 0 To UBound(intResultArray) - 1
@@ -108,31 +108,31 @@ Public Class CWordBank
                             Case "uppercase"
                                 strWord = objWordItem.Word.ToUpper
                             Case "originalcase", "original case"
-                                strWord = objWordItem.Word.ToString
+                                strWord = objWordItem.Word
                         End Select
-                        arrayListStrings.Items.Add(strWord)
+                        lstWords.Items.Add(strWord)
                         Exit For
                     End If
                 Next
             Next
             Select Case wordorder
                 Case "Alphabetical"
-                    arrayListStrings.Sorted = True
+                    lstWords.Sorted = True
                 Case "Original"
-                    'do nothing. items already added to array list in original order
+                    'do nothing. items already added to the list in original order
                 Case "Random"
                     Dim objRandom As CRandomGenerator = New CRandomGenerator
-                    ' Each value in intRandomArray is used as an index into arrayListStrings, so
+                    ' Each value in intRandomArray is used as an index into lstWords, so
                     ' every value must lie between 0 and Count - 1.
-                    Dim intRandomArray(0 To arrayListStrings.Items.Count - 1) As Integer
-                    Dim arrayListStringsRandom As ListBox
+                    Dim intRandomArray(0 To lstWords.Items.Count - 1) As Integer
+                    Dim lstRandomWords As ListBox
                     objRandom.RandomNumbers(intRandomArray)
-                    arrayListStringsRandom = New ListBox
-                    For i = 0 To arrayListStrings.Items.Count - 1
-                        arrayListStringsRandom.Items.Add(arrayListStrings.Items.Item(intRandomArray(i)))
+                    lstRandomWords = New ListBox
+                    For i = 0 To lstWords.Items.Count - 1
+                        lstRandomWords.Items.Add(lstWords.Items.Item(intRandomArray(i)))
                     Next
-                    arrayListStrings.Items.Clear()
-                    arrayListStrings.Items.AddRange(arrayListStringsRandom.Items)
+                    lstWords.Items.Clear()
+                    lstWords.Items.AddRange(lstRandomWords.Items)
             End Select
 
             ' When borders are hidden, Borders.Width keeps its earlier value and still enters the
@@ -203,9 +203,9 @@ Public Class CWordBank
                         If numbered = "Yes" Then
                             ' The number shown is the position in the final order, not the
                             ' WordNumber.
-                            str = k + 1 & ". " & arrayListStrings.Items(k)
+                            str = k + 1 & ". " & lstWords.Items(k)
                         Else
-                            str = arrayListStrings.Items(k)
+                            str = lstWords.Items(k)
                         End If
                         ' A blank entry at the top of a column is consumed, and the same row is
                         ' tried again with the next word.
@@ -277,7 +277,7 @@ Public Class CWordBank
         Dim sngLabelWidth As Single
         Dim sngLabelHeight As Single
         Dim sngWidth As Single
-        Dim sngRectangleWidth As Single
+        Dim sngBorderWidth As Single
         Dim sngLeft As Single
         Dim sngTop As Single
 
@@ -287,13 +287,13 @@ Public Class CWordBank
                 If PageNumber = intPageNumber Then
                     MUtilities.CatchFontError()
                     If Table.Borders.All Then
-                        sngRectangleWidth = Table.Borders.Width * sngZoom
+                        sngBorderWidth = Table.Borders.Width * sngZoom
                         sngLeft = Table.Left * sngZoom - intLeftOffSet
                         sngTop = Table.Top * sngZoom - intTopOffSet
                         sngWidth = Table.Width * sngZoom
                         sngHeight = Table.Height * sngZoom
                         rect = New Rectangle(sngLeft, sngTop, sngWidth, sngHeight)
-                        objPen = New Pen(Table.Borders.Color, sngRectangleWidth)
+                        objPen = New Pen(Table.Borders.Color, sngBorderWidth)
                         objGraphics.DrawRectangle(objPen, rect)
                         objPen.Dispose()
                     End If

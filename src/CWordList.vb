@@ -94,7 +94,7 @@ Public Sub Build(ByVal sngLeft As Single, ByVal sngWidth As Single, ByVal sngTop
                     Case Is = "uppercase"
                         strListItem = objWordItem.Word.ToUpper()
                     Case Is = "originalcase", "original case"
-                        strListItem = objWordItem.Word.ToString()
+                        strListItem = objWordItem.Word
                 End Select
                 objWordListBox.Items.Add(strListItem)
             Next
@@ -214,8 +214,7 @@ Public Sub Build(ByVal sngLeft As Single, ByVal sngWidth As Single, ByVal sngTop
                     ' Once the words run out, the remaining cells of the last column get no label.
                     If intWordCount < objWordList.Count Then
                         If numbered = "Yes" Then
-                            Dim tempwordcount As Integer = intWordCount + 1
-                            strListItem = tempwordcount.ToString() & ". " & CStr(objWordListBox.Items(intWordCount))
+                            strListItem = (intWordCount + 1).ToString() & ". " & CStr(objWordListBox.Items(intWordCount))
                         Else
                             strListItem = CStr(objWordListBox.Items(intWordCount))
                         End If
@@ -441,7 +440,6 @@ Public Class CWordListActivity
         Dim intTempx As Integer
         Dim objWordItem As CWordItem
         Dim strName As String
-        Dim intTempy As Integer
 
         Try
             ' -----------------------------------------------
@@ -462,10 +460,9 @@ Public Class CWordListActivity
                 Display.BlockClickEvents = True
 
                 For Each objWordItem In WordList
-                    intTempy = intTempx + 1
                     ' Display numbering starts at 1 while the list index starts at 0.
-                    strName = intTempy.ToString() & ". " & objWordItem.Word
-                    Display.CheckedListBox.Items.Add(strName.ToString())
+                    strName = (intTempx + 1).ToString() & ". " & objWordItem.Word
+                    Display.CheckedListBox.Items.Add(strName)
                     If objWordItem.Selected = True Then
                         ' intTempx counts from zero per item added, so it matches the checked-list
                         ' index only when CheckedListBox starts empty.
