@@ -248,9 +248,9 @@ Friend Class FWorkspace
             CheckPrinterSettings()
 
             '************************************************************************************
-            'Disable FPUa exceptions.
+            'Disable FPU exceptions.
             '************************************************************************************
-            FixFPUa()
+            FixFPU()
 
             '************************************************************************************
             'Show Start Page if indicated in settings.
@@ -275,9 +275,9 @@ Friend Class FWorkspace
             m_lblStatusPage.Text = String.Empty
 
             '************************************************************************************
-            'Disable FPUa exceptions.
+            'Disable FPU exceptions.
             '************************************************************************************
-            FixFPUa()
+            FixFPU()
 
             '************************************************************************************
             'Set up global graphics.
@@ -335,10 +335,10 @@ Friend Class FWorkspace
             '************************************************************************************
             'Set position of Main Window
             '************************************************************************************
-            Me.Height = CInt(AppSettings.MainWindow.Height)
-            Me.Width = CInt(AppSettings.MainWindow.Width)
-            Me.Left = CInt(AppSettings.MainWindow.Left)
-            Me.Top = CInt(AppSettings.MainWindow.Top)
+            Me.Height = AppSettings.MainWindow.Height
+            Me.Width = AppSettings.MainWindow.Width
+            Me.Left = AppSettings.MainWindow.Left
+            Me.Top = AppSettings.MainWindow.Top
 
             If AppSettings.MainWindow.WindowState = FormWindowState.Maximized Then
                 Me.WindowState = FormWindowState.Maximized
@@ -511,14 +511,14 @@ Friend Class FWorkspace
         Try
             AppSettings.MainWindow.WindowState = CInt(Me.WindowState)
 
-            strZoom = CStr(m_cboZoom.ComboBoxEx.Text)
-            ' For example, "80%" becomes 80. Text that is not a whole number after the % is
-            ' trimmed makes CInt throw, and the outer handler then skips writing the settings file
-            ' entirely.
-            intZoom = CInt(strZoom.TrimEnd(CChar("%")))
+            strZoom = m_cboZoom.ComboBoxEx.Text
+            ' For example, "80%" becomes 80 and "75.5%" 76. Text that is not a number after the %
+            ' is trimmed makes CInt throw, and the outer handler then skips writing the settings
+            ' file entirely.
+            intZoom = CInt(strZoom.TrimEnd("%"c))
             ' The multiplication is done in Decimal so 80 becomes exactly 0.80 before it is turned
             ' into a Single, giving 0.8.
-            sngZoom = Convert.ToSingle(CType(intZoom, Decimal) * 0.01D)
+            sngZoom = Convert.ToSingle(intZoom * 0.01D)
             AppSettings.Zoom = sngZoom
 
             ' Stored as "Version " followed by major.minor.build of this assembly; the revision
@@ -875,8 +875,6 @@ Friend Class FWorkspace
     ''' selected.
     ''' </summary>
     Private Sub UnloadActivity()
-        Dim intIndex As Integer = 0
-        Dim objActivity As CActivity
         Dim strTitle As String
         Dim tabPage As Crownwood.DotNetMagic.Controls.TabPage
         Dim intCurrentIndex As Integer
@@ -1083,9 +1081,7 @@ Friend Class FWorkspace
     ''' </summary>
     Private Sub OpenActivityDialog()
         Dim dlgOpenFile As OpenFileDialog
-        Dim strPath As String = ""
         Dim strName As String = ""
-        Dim intChoice As Integer
 
         Try
             dlgOpenFile = New OpenFileDialog
@@ -1101,8 +1097,7 @@ Friend Class FWorkspace
                 End If
                 ' The extension check ignores case, so ".WSW" is accepted. Any other extension
                 ' gets a warning and the file is not opened.
-                intChoice = String.Compare(IO.Path.GetExtension(strName), ".wsw", True)
-                If intChoice <> 0 Then
+                If String.Compare(IO.Path.GetExtension(strName), ".wsw", True) <> 0 Then
                     MessageBox.Show("File must be a word search worksheet file with the extension " & ".wsw" & ".", "Open File", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                     Exit Sub
                 End If
@@ -1135,8 +1130,6 @@ Friend Class FWorkspace
         Dim xnidChildren As XPath.XPathNodeIterator
         Dim xrsSettings As XmlReaderSettings
         Try
-            strFileDisplay = ""
-
             strFileDisplay = IO.Path.GetFileName(strFilePath)
 
             '************************************************************************************
@@ -2074,13 +2067,13 @@ Friend Class FWorkspace
                 Exit Sub
             End If
             If Not ActiveActivity Is Nothing Then
-                strZoom = CStr(m_cboZoom.ComboBoxEx.Text)
-                ' Text that is not a whole number once the % is trimmed, such as "abc" or "75.5%",
-                ' makes CInt throw, and the error is reported without changing the zoom.
-                intZoom = CInt(strZoom.TrimEnd(CChar("%")))
+                strZoom = m_cboZoom.ComboBoxEx.Text
+                ' Text that is not a number once the % is trimmed, such as "abc", makes CInt
+                ' throw, and the error is reported without changing the zoom.
+                intZoom = CInt(strZoom.TrimEnd("%"c))
                 ' Typed values outside the listed range are applied as entered. For example,
                 ' "120%" gives 1.2, and EnableDisableZoom then turns Zoom In off.
-                sngZoom = Convert.ToSingle(CType(intZoom, Decimal) * 0.01D)
+                sngZoom = Convert.ToSingle(intZoom * 0.01D)
                 ActiveActivity.Zoom = sngZoom
                 AppSettings.Zoom = sngZoom
                 EnableDisableZoom(sngZoom)
@@ -2263,7 +2256,7 @@ Friend Class FWorkspace
     Private Sub ShowWordListEditor()
         Dim dlgWordListEditor As FWordListEditor
         Try
-            FixFPUa()
+            FixFPU()
             dlgWordListEditor = New FWordListEditor
             dlgWordListEditor.ShowDialog()
         Catch exc As Exception
@@ -2277,7 +2270,7 @@ Friend Class FWorkspace
         Dim dlgQuotationRiddleEditor As FRiddleEditor
 
         Try
-            FixFPUa()
+            FixFPU()
             dlgQuotationRiddleEditor = New FRiddleEditor
             dlgQuotationRiddleEditor.ShowDialog()
 
@@ -2362,7 +2355,6 @@ Friend Class FWorkspace
         Dim tabPage As Crownwood.DotNetMagic.Controls.TabPage
         Dim ucStartUp As UStartUp
         Dim ctlWorkspace As Crownwood.DotNetMagic.Controls.TabControl
-        Dim pagStartPage As Crownwood.DotNetMagic.Controls.TabPage
         Try
             '************************************************************************************
             'Try to find start page and if existing, make current page and exit sub
@@ -2393,8 +2385,7 @@ Friend Class FWorkspace
                 AddHandler ucStartUp.WorksheetWizard, AddressOf FireShowWizard
                 ucStartUp.Dock = System.Windows.Forms.DockStyle.Fill
 
-                pagStartPage = tabPage
-                With pagStartPage
+                With tabPage
                     .DockPadding.Top = 0
                     .Name = "StartPage"
                     .Title = "Start Page"

@@ -368,7 +368,7 @@ Module MUtilities
     ''' runtime's default control word). The C runtime DLL exists only on Windows; elsewhere the
     ''' call fails and is skipped.
     ''' </summary>
-    Public Sub FixFPUa()
+    Public Sub FixFPU()
         Try
             SafeNativeMethods._controlfp(&H9001F, &HFFFFF)
         Catch exc As Exception
