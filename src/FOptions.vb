@@ -113,7 +113,6 @@ Partial Public Class FOptions
 
 			'Perform Reset of Defaults, if any.
 			Dim strPath As String = String.Empty
-			Dim blnResetSettings As Boolean = False
 			If chkApplicationSettings.Checked = True Then
 				strPath = ApplicationDataFolder & "\appsettings.xml"
 				If System.IO.File.Exists(strPath) Then

@@ -504,7 +504,7 @@ Partial Public Class FWizard
 
                     For intLoop = 0 To strFileNames.Length - 1
 
-                        strFile = strFileNames(intLoop).ToString
+                        strFile = strFileNames(intLoop)
 
                         If String.Compare(strFileName, strFile, True) = 0 Then
 

@@ -17,14 +17,14 @@ Public Class TextEditor
                 ' Request an edit service from the current context
                 edSvc = CType(provider.GetService(GetType(System.Windows.Forms.Design.IWindowsFormsEditorService)), System.Windows.Forms.Design.IWindowsFormsEditorService)
                 ' Create the editor form
-                Dim InstertEdit As New FInstructionsEditor
+                Dim frmEditor As New FInstructionsEditor
                 ' Set the current instructions
-                InstertEdit.Instructions = Convert.ToString(value)
+                frmEditor.Instructions = Convert.ToString(value)
                 ' Show the form
-                edSvc.ShowDialog(InstertEdit)
+                edSvc.ShowDialog(frmEditor)
                 ' Return the edited instructions
-                value = InstertEdit.Instructions
-                InstertEdit.Dispose()
+                value = frmEditor.Instructions
+                frmEditor.Dispose()
             End If
             ' The Instructions property is read back whatever the dialog result, so the form alone
             ' decides whether closing without saving keeps the old text.

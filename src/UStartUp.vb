@@ -112,11 +112,10 @@ Public Class UStartUp
     Private Sub lnkZallaLor_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lnkWebsite.LinkClicked
         Try
 
-            Dim fileName As String = "http://www.puzzleworks.example"
             ' In .NET Framework, Process.Start uses shell execute by default, so the address opens
             ' in the default browser. A missing handler throws and is reported through
             ' HandleException.
-            Process.Start(fileName)
+            Process.Start("http://www.puzzleworks.example")
 
         Catch ex As Exception
             HandleException(Me.Name, ex)
@@ -127,8 +126,7 @@ Public Class UStartUp
     Private Sub lnkForums_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lnkForums.LinkClicked
         Try
 
-            Dim fileName As String = "http://www.puzzleworks.example/forums"
-            Process.Start(fileName)
+            Process.Start("http://www.puzzleworks.example/forums")
 
         Catch ex As Exception
             HandleException(Me.Name, ex)
@@ -139,8 +137,7 @@ Public Class UStartUp
     Private Sub picThumbnailWebsite_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles picThumbnailWebsite.Click
         Try
 
-            Dim fileName As String = "http://www.puzzleworks.example"
-            Process.Start(fileName)
+            Process.Start("http://www.puzzleworks.example")
 
         Catch ex As Exception
             HandleException(Me.Name, ex)
@@ -173,8 +170,7 @@ Public Class UStartUp
     Private Sub picThumbnailForums_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles picThumbnailForums.Click
         Try
 
-            Dim fileName As String = "http://www.puzzleworks.example/forums"
-            Process.Start(fileName)
+            Process.Start("http://www.puzzleworks.example/forums")
 
         Catch ex As Exception
             HandleException(Me.Name, ex)
@@ -202,8 +198,7 @@ Public Class UStartUp
     Private Sub picThumbnailTutorial1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles picThumbnailTutorial1.Click
         Try
 
-            Dim fileName As String = "http://www.puzzleworks.example/products/tutorials/wordsearch/Creating_Your_First_Word_Search.htm"
-            Process.Start(fileName)
+            Process.Start("http://www.puzzleworks.example/products/tutorials/wordsearch/Creating_Your_First_Word_Search.htm")
 
         Catch ex As Exception
             HandleException(Me.Name, ex)
@@ -214,8 +209,7 @@ Public Class UStartUp
     Private Sub picThumbnailTutorial2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles picThumbnailTutorial2.Click
         Try
 
-            Dim fileName As String = "http://www.puzzleworks.example/products/tutorials/wordsearch/Word_List_Tutorial.htm"
-            Process.Start(fileName)
+            Process.Start("http://www.puzzleworks.example/products/tutorials/wordsearch/Word_List_Tutorial.htm")
 
         Catch ex As Exception
             HandleException(Me.Name, ex)
@@ -226,8 +220,7 @@ Public Class UStartUp
     Private Sub lnkTutorial1_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lnkTutorial1.LinkClicked
         Try
 
-            Dim fileName As String = "http://www.puzzleworks.example/products/tutorials/wordsearch/Creating_Your_First_Word_Search.htm"
-            Process.Start(fileName)
+            Process.Start("http://www.puzzleworks.example/products/tutorials/wordsearch/Creating_Your_First_Word_Search.htm")
 
         Catch ex As Exception
             HandleException(Me.Name, ex)
@@ -238,8 +231,7 @@ Public Class UStartUp
     Private Sub lnkTutorial2_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lnkTutorial2.LinkClicked
         Try
 
-            Dim fileName As String = "http://www.puzzleworks.example/products/tutorials/wordsearch/Word_List_Tutorial.htm"
-            Process.Start(fileName)
+            Process.Start("http://www.puzzleworks.example/products/tutorials/wordsearch/Word_List_Tutorial.htm")
 
         Catch ex As Exception
             HandleException(Me.Name, ex)
