@@ -18,9 +18,9 @@ Public Class CGridSection
     Private _intNumberOfBlankRows As Integer
     Private _intNumberOfBlankCols As Integer
     Private _intFirstBlankCol As Integer
-    Private _intLastBlankCol As Integer
+    Private _intBlankColEnd As Integer
     Private _intFirstBlankRow As Integer
-    Private _intLastBlankRow As Integer
+    Private _intBlankRowEnd As Integer
     Public Property NumberOfRows() As Integer
         Get
             Return _intNumberOfRows
@@ -93,12 +93,12 @@ Public Class CGridSection
             _intFirstBlankCol = Value
         End Set
     End Property
-    Public Property LastBlankCol() As Integer
+    Public Property BlankColEnd() As Integer
         Get
-            Return _intLastBlankCol
+            Return _intBlankColEnd
         End Get
         Set(ByVal Value As Integer)
-            _intLastBlankCol = Value
+            _intBlankColEnd = Value
         End Set
     End Property
     Public Property FirstBlankRow() As Integer
@@ -109,12 +109,12 @@ Public Class CGridSection
             _intFirstBlankRow = Value
         End Set
     End Property
-    Public Property LastBlankRow() As Integer
+    Public Property BlankRowEnd() As Integer
         Get
-            Return _intLastBlankRow
+            Return _intBlankRowEnd
         End Get
         Set(ByVal Value As Integer)
-            _intLastBlankRow = Value
+            _intBlankRowEnd = Value
         End Set
     End Property
 #End Region
@@ -127,7 +127,7 @@ Public Class CGridSection
     ''' Picks the blank block. Its size is 40 to 70 percent of the section each way. Its start
     ''' is 30 to 70 percent of the leftover space past FirstCol or FirstRow, so the block never
     ''' reaches beyond FirstCol + NumberOfCols. Example: 20 columns from 0 with draws 5 and 4
-    ''' give 10 blank columns, FirstBlankCol 4, LastBlankCol 14.
+    ''' give 10 blank columns, FirstBlankCol 4, BlankColEnd 14.
     ''' </summary>
     Public Sub CalculateHole()
         Try
@@ -143,8 +143,7 @@ Public Class CGridSection
             intRnd = CType(Int((5 * Rnd()) + 3), Integer)
             sngRnd = CType(intRnd / 10, Single)
             FirstBlankCol = CType(FirstCol + ((NumberOfCols - NumberOfBlankCols) * sngRnd), Integer)
-            ' Count added to the start, with no minus one.
-            LastBlankCol = FirstBlankCol + NumberOfBlankCols
+            BlankColEnd = FirstBlankCol + NumberOfBlankCols
             'Rows
             intRnd = CType(Int((4 * Rnd()) + 4), Integer)
             sngRnd = CType(intRnd / 10, Single)
@@ -152,7 +151,7 @@ Public Class CGridSection
             intRnd = CType(Int((5 * Rnd()) + 3), Integer)
             sngRnd = CType(intRnd / 10, Single)
             FirstBlankRow = CType(FirstRow + ((NumberOfRows - NumberOfBlankRows) * sngRnd), Integer)
-            LastBlankRow = FirstBlankRow + NumberOfBlankRows
+            BlankRowEnd = FirstBlankRow + NumberOfBlankRows
         Catch objException As Exception
             MExceptionHandler.HandleException(m_strModuleName, objException)
         End Try

@@ -886,17 +886,17 @@ Public Class CWordSearchActivity
 
                 'blank out the hole calculated for each quarter of the grid
                 For Each cellA In MyGrid.Cells
-                    ' LastBlankCol and LastBlankRow are treated as exclusive limits.
-                    If cellA.ColNumber >= topLeft.FirstBlankCol And cellA.ColNumber < topLeft.LastBlankCol And cellA.RowNumber >= topLeft.FirstBlankRow And cellA.RowNumber < topLeft.LastBlankRow Then
+                    ' BlankColEnd and BlankRowEnd are exclusive limits.
+                    If cellA.ColNumber >= topLeft.FirstBlankCol And cellA.ColNumber < topLeft.BlankColEnd And cellA.RowNumber >= topLeft.FirstBlankRow And cellA.RowNumber < topLeft.BlankRowEnd Then
                         cellA.Labels(0).Blank = True
                         cellA.Blank = True
-                    ElseIf cellA.ColNumber >= topRight.FirstBlankCol And cellA.ColNumber < topRight.LastBlankCol And cellA.RowNumber >= topRight.FirstBlankRow And cellA.RowNumber < topRight.LastBlankRow Then
+                    ElseIf cellA.ColNumber >= topRight.FirstBlankCol And cellA.ColNumber < topRight.BlankColEnd And cellA.RowNumber >= topRight.FirstBlankRow And cellA.RowNumber < topRight.BlankRowEnd Then
                         cellA.Labels(0).Blank = True
                         cellA.Blank = True
-                    ElseIf cellA.ColNumber >= bottomLeft.FirstBlankCol And cellA.ColNumber < bottomLeft.LastBlankCol And cellA.RowNumber >= bottomLeft.FirstBlankRow And cellA.RowNumber < bottomLeft.LastBlankRow Then
+                    ElseIf cellA.ColNumber >= bottomLeft.FirstBlankCol And cellA.ColNumber < bottomLeft.BlankColEnd And cellA.RowNumber >= bottomLeft.FirstBlankRow And cellA.RowNumber < bottomLeft.BlankRowEnd Then
                         cellA.Labels(0).Blank = True
                         cellA.Blank = True
-                    ElseIf cellA.ColNumber >= bottomRight.FirstBlankCol And cellA.ColNumber < bottomRight.LastBlankCol And cellA.RowNumber >= bottomRight.FirstBlankRow And cellA.RowNumber < bottomRight.LastBlankRow Then
+                    ElseIf cellA.ColNumber >= bottomRight.FirstBlankCol And cellA.ColNumber < bottomRight.BlankColEnd And cellA.RowNumber >= bottomRight.FirstBlankRow And cellA.RowNumber < bottomRight.BlankRowEnd Then
                         cellA.Labels(0).Blank = True
                         cellA.Blank = True
                     End If

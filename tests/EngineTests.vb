@@ -161,7 +161,7 @@ Public Class EngineTests
     <Fact>
     Public Sub ShowAnswers_DrawsTheCapsulesAndOffAgainRemovesThem()
         Dim objActivity = NewWorksheet(Fruits)
-        Dim intRed = Function() As Integer
+        Dim CountRedPixels = Function() As Integer
                          Dim objBitmap = CType(objActivity.Display.picPage.Image, Bitmap)
                          Dim intCount = 0
                          For x = 0 To objBitmap.Width - 1 Step 2
@@ -172,15 +172,15 @@ Public Class EngineTests
                          Next
                          Return intCount
                      End Function
-        Assert.Equal(0, intRed())
+        Assert.Equal(0, CountRedPixels())
 
         [Global].ShowAnswers = True
         objActivity.ReDrawPage()
-        Assert.True(intRed() > 0)
+        Assert.True(CountRedPixels() > 0)
 
         [Global].ShowAnswers = False
         objActivity.ReDrawPage()
-        Assert.Equal(0, intRed())
+        Assert.Equal(0, CountRedPixels())
     End Sub
 
 End Class
